@@ -221,7 +221,7 @@ Public Class DQSerialIO
             Dim ex As New Exception
             Dim returnValue As Integer
             Try
-                portNameBuffer = SerialPort.GetPortNames()
+                portNameBuffer = If(IsUnix(), UnixCOMPorts(), SerialPort.GetPortNames())
                 serialSuccess = True        ' Initialize to success.
                 flag = False
 
@@ -865,7 +865,7 @@ Public Class DQSerialIO
         Dim availableCOMs As New ArrayList()
         Dim item As String
         Try
-            For Each item In My.Computer.Ports.SerialPortNames
+            For Each item In If(IsUnix(), UnixCOMPorts(), My.Computer.Ports.SerialPortNames)
                 availableCOMs.Add(item)
             Next
 
@@ -881,6 +881,18 @@ Public Class DQSerialIO
 
             Return Nothing
         End Try
+    End Function
+
+    ' ******************************************************************************
+    ' Mono on Unix opens a port name as a path, so there the ports are the COM<n> entries
+    ' of the working directory.
+    ' ******************************************************************************
+    Private Shared Function IsUnix() As Boolean
+        Return Environment.OSVersion.Platform = PlatformID.Unix
+    End Function
+
+    Private Shared Function UnixCOMPorts() As String()
+        Return (From entry In IO.Directory.GetFileSystemEntries(".", "COM*") Select IO.Path.GetFileName(entry)).ToArray()
     End Function
 
     ' ******************************************************************************

@@ -279,6 +279,19 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
+    ''' Event Handler for btnClear.
+    ''' </summary>
+    Private Sub btnClear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClear.Click
+
+        calData.ClearData()
+        InitializeDataList()
+        txtDataPoint.Text = "1"
+        btnEdit.Enabled = False
+        btnClear.Enabled = False
+        btnDataPlot.Enabled = False
+    End Sub
+
+    ''' <summary>
     ''' Event Handler for btnDataPlot.
     ''' </summary>
     Private Sub btnDataPlot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDataPlot.Click

@@ -295,6 +295,21 @@ Partial Public Class frmMain
 
     End Sub
 
+    ''' <summary>
+    ''' Prints the report of the current calibration type, for a serial number the operator types.
+    ''' An empty serial number prints nothing.
+    ''' </summary>
+    Private Sub CreateReport()
+        Dim sn As String = InputBox("Serial number of the device:", "SydeLix")
+        If sn = "" Then Exit Sub
+
+        If calibrationType = CalibrationTypeEnum.PAPM Then
+            PrintReport(sn, txtPressureUnit.Text, txtOldPA.Text, txtOldPM.Text, adjustedPA, adjustedPM)
+        Else
+            PrintReport(sn, txtPressureUnit.Text, txtOldC1.Text, txtOldT1.Text, txtD1.Text, adjustedC1, adjustedT1)
+        End If
+    End Sub
+
     ' Print PA and PM report
     Private Sub btnPrintPAPMReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintPAPMReport.Click
 
@@ -617,7 +632,8 @@ Partial Public Class frmMain
         diaFindDevices.ShowDialog()
 
         ' If a device was found, change the device id and the port id to that of the found device.
-        If diaFindDevices.NumDevicesFound > 0 Then
+        Dim found As Integer = diaFindDevices.NumDevicesFound
+        If found > 0 Then
             If (diaFindDevices.DeviceBaudRate <> 0) And (diaFindDevices.DeviceBaudRate <> 0) Then
                 comport.Baud = diaFindDevices.DeviceBaudRate
             End If
@@ -635,7 +651,7 @@ Partial Public Class frmMain
             deviceFound = True
         End If
 
-        Return diaFindDevices.NumDevicesFound
+        Return found
     End Function
 
 #Region " Database Transfer "
@@ -651,6 +667,45 @@ Partial Public Class frmMain
 
         AppendToDatabaseTransferFile()
 
+    End Sub
+
+    ''' <summary>
+    ''' Appends one line to a database transfer file the operator picks: the parameters in the order
+    ''' of diaUserInputDatabaseFile, comma separated. An intelligent device is read over the serial
+    ''' link; for a transducer board the operator types them, with the new C1/T1 and D1 filled in.
+    ''' </summary>
+    Private Sub AppendToDatabaseTransferFile()
+        Dim parameters() As String = {"SN", "U0", "Y1", "Y2", "Y3", "C1", "C2", "C3", "D1", "D2", "T1", "T2", "T3", "T4", "T5", "UN", "PA", "PM", "MN", "PO"}
+        Dim saveDialog As New SaveFileDialog
+
+        saveDialog.OverwritePrompt = False
+        saveDialog.Title = "Append to database transfer file"
+        If saveDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+
+        If deviceType = DeviceTypeEnum.Intelligent Then
+            If Not deviceFound Then
+                If SearchForDevices() = 0 Then Exit Sub
+            End If
+            comport.OpenPort()
+            Using sw As New IO.StreamWriter(saveDialog.FileName, True)
+                For i As Integer = 0 To parameters.Length - 1
+                    GetParameterValueAndWriteToFile(sw, parameters(i), If(i < parameters.Length - 1, ",", vbCrLf))
+                Next
+            End Using
+            comport.ClosePort()
+        Else
+            With diaUserInputDatabaseFile
+                .C1 = txtNewC1.Text
+                .T1 = txtNewT1.Text
+                .D1 = txtD1.Text
+                ' A transducer board has no PA and PM, so the neutral values are written.
+                .PA = "0"
+                .PM = "1"
+                If .ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+                IO.File.AppendAllText(saveDialog.FileName, String.Join(",", {.SN, .U0, .Y1, .Y2, .Y3, .C1, .C2, .C3, .D1, .D2,
+                    .T1, .T2, .T3, .T4, .T5, .UN, .PA, .PM, .MN, TranslatePO(.PO)}) & vbCrLf)
+            End With
+        End If
     End Sub
 
     Public Function GetParameterValueAndWriteToFile(ByVal sw As System.IO.StreamWriter, ByVal parameter As String, ByVal terminator As String) As String

@@ -117,6 +117,16 @@ Partial Public Class frmMain
     Private Const CORRECTION_TYPE_OFFSET_AND_SPAN As Integer = 1
     Private Const CORRECTION_TYPE_NO_CORRECTION As Integer = 2
 
+    Private Enum DeviceTypeEnum
+        Transducer = DEVICE_TYPE_TRANSDUCER
+        Intelligent = DEVICE_TYPE_INTELLIGENT
+    End Enum
+
+    Private Enum CalibrationTypeEnum
+        C1T1 = CALIBRATION_TYPE_C1T1
+        PAPM = CALIBRATION_TYPE_PAPM
+    End Enum
+
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
