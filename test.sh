@@ -1,8 +1,13 @@
 #!/usr/bin/env bash
 # Builds SydeLix, its stand-ins and its tests, then runs all tests under Mono.
-set -e
+set -e -o pipefail
 cd "$(dirname "$0")"
 dotnet build tests/SydeLix.Tests.vbproj -nologo -v q
 source ./services.sh
 cd tests/bin/Debug/net48
-mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe SydeLix.Tests.dll "$@"
+mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe SydeLix.Tests.dll "$@" |
+    tee /dev/stderr |
+    sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' |
+    while read -r total errors failed skipped; do
+        echo "xunit: $((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
+    done

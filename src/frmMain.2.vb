@@ -35,7 +35,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub frmMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         GC.Collect()
-        Application.Exit()
+        ' Mono's Application.Exit raises FormClosing again, with this reason; exiting once is enough.
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     ''' <summary>

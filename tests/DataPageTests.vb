@@ -9,6 +9,8 @@ Public Class DataPageTests
                    Assert.True(main.pnlCalibrationType.Visible)
                    Assert.False(main.pnlData.Visible)
                    Assert.StartsWith("SydeLix", main.Text)
+                   main.Close()
+                   Assert.True(main.IsDisposed)
                End Sub)
     End Sub
 

@@ -8,17 +8,21 @@ Imports System.Threading
 ''' </summary>
 Public NotInheritable Class Ui
 
+    Private Shared uiThread As Thread
     Private Shared marshal As Control
     Private Shared ReadOnly answers As New Queue(Of Action(Of Form))
     Private Shared ReadOnly answered As New HashSet(Of Form)
     Private Shared ReadOnly unexpected As New List(Of String)
     Public Shared ReadOnly Messages As New List(Of String)
 
-    ''' <summary>Starts the UI thread on first use.</summary>
+    ''' <summary>
+    ''' Starts the UI thread on first use, and again after closing the main window ended its loop
+    ''' with Application.Exit.
+    ''' </summary>
     Private Shared Sub Start()
-        If marshal IsNot Nothing Then Return
+        If uiThread IsNot Nothing AndAlso Not uiThread.Join(100) Then Return
         Dim ready As New ManualResetEvent(False)
-        Dim thread As New Thread(Sub()
+        uiThread = New Thread(Sub()
                                      marshal = New Control()
                                      marshal.CreateControl()
                                      Dim handle As IntPtr = marshal.Handle
@@ -28,8 +32,8 @@ Public NotInheritable Class Ui
                                      ready.Set()
                                      Application.Run()
                                  End Sub) With {.IsBackground = True}
-        thread.SetApartmentState(ApartmentState.STA)
-        thread.Start()
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.Start()
         ready.WaitOne()
     End Sub
 
