@@ -1,5 +1,4 @@
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
+<Collection("UI")>
 Public Class DataPageTests
 
     <Fact>

@@ -1,5 +1,6 @@
 Imports System.Drawing
 
+<Collection("UI")>
 Public Class PlotTests
 
     ''' <summary>The chart as drawn: the number of pixels in the channel's red.</summary>

@@ -140,3 +140,22 @@ Public Module OperatorSteps
     End Function
 
 End Module
+
+''' <summary>The test classes share the UI thread, which is ended once they have all run.</summary>
+<CollectionDefinition("UI")>
+Public Class UiCollection
+    Implements ICollectionFixture(Of UiShutdown)
+End Class
+
+Public Class UiShutdown
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Run(Sub()
+                   For Each form In Application.OpenForms.Cast(Of Form)().ToList()
+                       form.Dispose()
+                   Next
+                   Application.ExitThread()
+               End Sub)
+    End Sub
+End Class
