@@ -23,6 +23,8 @@ Public Class TextPrint
 
     Protected Overrides Sub OnPrintPage(ByVal e As PrintPageEventArgs)
         MyBase.OnPrintPage(e)
+        ' Mono's printer graphics draw hundredths of an inch as points; scale them back.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then e.Graphics.ScaleTransform(0.72F, 0.72F)
         Dim lineHeight As Single = Font.GetHeight(e.Graphics)
         Dim y As Single = e.MarginBounds.Top
         Using format As New StringFormat()
