@@ -1004,8 +1004,9 @@ Public Class DQSerialIO
             ' unrequested output, not leftovers of earlier replies.
             comPort.DiscardInBuffer()
             Do
-                ' Collect whatever arrives during the listening time.
-                serialData = serialData & comPort.ReadExisting()
+                ' Collect whatever arrives during the listening time. Mono's ReadExisting waits for
+                ' data when none is there, so it is called only when bytes have arrived.
+                If comPort.BytesToRead > 0 Then serialData = serialData & comPort.ReadExisting()
                 Application.DoEvents()
                 LastRead = DateTime.Now
             Loop While LastRead.Ticks() <= m_LastData + CLng(byteXferTimeSec * TICKS_PER_SECOND)

@@ -61,8 +61,7 @@ Public Class DataPageTests
 
     <Fact>
     Public Sub SaveThenLoadRoundTripsAndRemembersTheFolders()
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "sydelix-data")
-        IO.Directory.CreateDirectory(folder)
+        Dim folder As String = DataFolder
         Dim file As String = IO.Path.Combine(folder, "points.txt")
         IO.File.Delete(file)
         Ui.Run(Sub()
@@ -84,7 +83,7 @@ Public Class DataPageTests
 
     <Fact>
     Public Sub LoadStopsAtABadLineWithItsNumber()
-        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "sydelix-bad.txt")
+        Dim file As String = IO.Path.Combine(DataFolder, "bad.txt")
         IO.File.WriteAllText(file, "100" & vbCrLf & "10,10.02" & vbCrLf & "20;20.1" & vbCrLf)
         Ui.Run(Sub()
                    Dim main = Ui.StartMain()

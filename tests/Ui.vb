@@ -13,6 +13,7 @@ Public NotInheritable Class Ui
     Private Shared ReadOnly answers As New Queue(Of Action(Of Form))
     Private Shared ReadOnly answered As New HashSet(Of Form)
     Private Shared ReadOnly unexpected As New List(Of String)
+    Private Shared answerFailure As Exception
     Public Shared ReadOnly Messages As New List(Of String)
 
     ''' <summary>
@@ -45,6 +46,7 @@ Public NotInheritable Class Ui
                            answers.Clear()
                            unexpected.Clear()
                            Messages.Clear()
+                           answerFailure = Nothing
                            For Each answer In expected
                                answers.Enqueue(answer)
                            Next
@@ -54,6 +56,7 @@ Public NotInheritable Class Ui
                                failure = ex
                            End Try
                        End Sub)
+        If answerFailure IsNot Nothing Then failure = answerFailure
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
         Assert.True(unexpected.Count = 0, "unexpected dialog: " & String.Join(" | ", unexpected))
         Assert.True(answers.Count = 0, answers.Count & " expected dialog(s) not shown; messages: " & String.Join(" | ", Messages))
@@ -80,7 +83,17 @@ Public NotInheritable Class Ui
             unexpected.Add(If(field IsNot Nothing, Messages.Last(), top.Text))
             top.Close()
         Else
-            answers.Dequeue()(top)
+            ' Posted, not called: Mono fires no timer tick while a tick runs, and the answer may open
+            ' a further dialog that needs answering.
+            Dim answer As Action(Of Form) = answers.Dequeue()
+            marshal.BeginInvoke(Sub()
+                                    Try
+                                        answer(top)
+                                    Catch ex As Exception
+                                        answerFailure = ex
+                                        top.Close()
+                                    End Try
+                                End Sub)
         End If
     End Sub
 
@@ -117,6 +130,12 @@ End Class
 
 ''' <summary>Steps an operator takes on the main window.</summary>
 Public Module OperatorSteps
+
+    ''' <summary>
+    ''' The folder of the tests' files. The file dialogs open where they were last used, and Mono's
+    ''' hang there at times over a folder that holds pictures, such as the system's temp folder.
+    ''' </summary>
+    Public ReadOnly DataFolder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "sydelix-data")).FullName
 
     ''' <summary>Chooses the calibration type and adds the points (applied, indicated pairs).</summary>
     Public Sub EnterPoints(ByVal main As SydeLix.frmMain, ByVal typeButton As Button, ByVal fullScale As String, ParamArray points() As Double)

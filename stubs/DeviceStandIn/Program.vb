@@ -21,7 +21,8 @@ Module Program
 
     Private Class Device
         Public ID As String
-        Public Parameters As New Dictionary(Of String, String)
+        ' Every device answers VR with its firmware version.
+        Public Parameters As New Dictionary(Of String, String) From {{"VR", "1.00"}}
         Public Continuous As Boolean
 
         Public Function Value(ByVal name As String) As Double
@@ -81,6 +82,8 @@ Module Program
     End Function
     <DllImport("libc", SetLastError:=True)> Private Function write(ByVal fd As Integer, ByVal buffer() As Byte, ByVal count As IntPtr) As IntPtr
     End Function
+    <DllImport("libc")> Private Function unlink(ByVal path As String) As Integer
+    End Function
     <DllImport("libc", SetLastError:=True)> Private Function symlink(ByVal target As String, ByVal link As String) As Integer
     End Function
 
@@ -118,7 +121,7 @@ Module Program
     End Function
 
     Sub Main(ByVal args() As String)
-        If args.Length < 2 Then
+        If args.Length < 1 Then
             Console.Error.WriteLine("usage: DeviceStandIn LINK DEVICES...")
             Environment.Exit(2)
         End If
@@ -146,7 +149,7 @@ Module Program
         tcgetattr(slave, termios)
         cfmakeraw(termios)
         tcsetattr(slave, 0, termios)
-        If File.Exists(args(0)) OrElse Directory.Exists(args(0)) Then File.Delete(args(0))
+        unlink(args(0))
         symlink(slaveName, args(0))
         Console.WriteLine("DeviceStandIn: " & devices.Count & " device(s) on " & args(0) & " -> " & slaveName)
 

@@ -1,0 +1,166 @@
+''' <summary>The device stand-in on COM1 in the working folder, for one test.</summary>
+Public Class StandIn
+    Implements IDisposable
+
+    Private ReadOnly loop1 As Process
+
+    Public Sub New(ByVal devices As String)
+        loop1 = Process.Start(New ProcessStartInfo("mono", "DeviceStandIn.exe COM1 " & devices) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True})
+        ' It says so once COM1 is linked.
+        loop1.StandardOutput.ReadLine()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        loop1.Kill()
+        loop1.WaitForExit()
+    End Sub
+
+End Class
+
+<Collection("UI")>
+Public Class DeviceTests
+
+    Private Const Device01 As String = "01 PA=0.25 PM=1.002 C1=-1234.5 T1=29.8 D1=0.03 MD=1 RAW=14.5"
+    Private Const Device02 As String = "02 PA=-0.5 PM=0.998 C1=-1500.25 T1=30.1 D1=0.02 MD=1 RAW=10"
+
+    ''' <summary>Answers Find Devices: searches COM1 and selects the device in this list position.</summary>
+    Public Shared Function FindAndSelect(ByVal index As Integer, Optional ByVal found() As String = Nothing) As Action(Of Form)
+        Return Ui.Dialog(Of SydeLix.diaFindDevices)(
+            Sub(dialog)
+                Assert.Equal("COM1", dialog.cboComPort.Text)
+                dialog.btnFindDevice.PerformClick()
+                If found IsNot Nothing Then Assert.Equal(found, dialog.lstDevicesFound.Items.Cast(Of String)())
+                dialog.lstDevicesFound.SelectedIndex = index
+                dialog.btnSelectDevice.PerformClick()
+            End Sub)
+    End Function
+
+    Private Shared Sub PAPMPage(ByVal main As SydeLix.frmMain, ByVal typeButton As Button)
+        EnterLine(main, typeButton)
+        main.btnNext.PerformClick()
+        main.btnOffsetSpanAdjustment.PerformClick()
+        main.btnNext.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub FindDevicesListsTheLoopAndGetReadsTheSelectedDeviceAtOnce()
+        Using New StandIn(Device01 & " " & Device02)
+            Ui.Run(Sub()
+                       Dim main = Ui.StartMain()
+                       PAPMPage(main, main.btnIntelligentPAPM)
+                       main.btnGetPAAndPMFromDevice.PerformClick()
+                       Assert.Equal({"-0.5", "0.998"}, {main.txtOldPA.Text, main.txtOldPM.Text})
+                   End Sub, FindAndSelect(1, {"ID: 01", "ID: 02"}))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelStopsASearch()
+        Using New StandIn("")
+            Ui.Run(Sub()
+                       Dim main = Ui.StartMain()
+                       PAPMPage(main, main.btnIntelligentC1T1)
+                       main.btnGetC1T1D1FromDevice.PerformClick()
+                       Assert.Equal("", main.txtOldC1.Text)
+                   End Sub,
+                   Ui.Dialog(Of SydeLix.diaFindDevices)(
+                       Sub(dialog)
+                           Dim cancel As New Timer With {.Interval = 300}
+                           AddHandler cancel.Tick, Sub()
+                                                       cancel.Stop()
+                                                       dialog.btnCancel.PerformClick()
+                                                   End Sub
+                           cancel.Start()
+                           Dim started As Date = Now
+                           dialog.btnFindDevice.PerformClick()
+                           Assert.Equal("Search cancelled.", dialog.txtStatus.Text)
+                           Assert.True((Now - started).TotalSeconds < 4)
+                           dialog.Close()
+                       End Sub))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GetC1T1D1FillsTheBoxesFromTheDevice()
+        Using New StandIn(Device01)
+            Ui.Run(Sub()
+                       Dim main = Ui.StartMain()
+                       PAPMPage(main, main.btnIntelligentC1T1)
+                       main.btnGetC1T1D1FromDevice.PerformClick()
+                       Assert.Equal({"-1234.5", "29.8", "0.03"}, {main.txtOldC1.Text, main.txtOldT1.Text, main.txtD1.Text})
+                       Assert.True(main.btnCalculateNewC1T1.Enabled)
+                   End Sub, FindAndSelect(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WritePAAndPMChangesTheDevice()
+        Using New StandIn(Device01)
+            Ui.Run(Sub()
+                       Dim main = Ui.StartMain()
+                       PAPMPage(main, main.btnIntelligentPAPM)
+                       main.btnGetPAAndPMFromDevice.PerformClick()
+                       main.btnCalculatePAPM.PerformClick()
+                       Dim written As String() = {main.txtNewPA.Text, main.txtNewPM.Text}
+                       main.btnWritePAAndPMToDevice.PerformClick()
+                       Assert.StartsWith("Write new PA and PM values to device ID: 01 on COM1?", Ui.Messages(0))
+                       main.btnPrevious.PerformClick()
+                       main.btnNext.PerformClick()
+                       main.btnGetPAAndPMFromDevice.PerformClick()
+                       Assert.Equal(written, {main.txtOldPA.Text, main.txtOldPM.Text})
+                   End Sub, FindAndSelect(0), Ui.Click("Yes"), Ui.Click("OK"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContinuousDataIsStoppedWhenTheOperatorAgrees()
+        Using New StandIn(Device01 & " continuous")
+            Ui.Run(Sub()
+                       Dim main = Ui.StartMain()
+                       PAPMPage(main, main.btnIntelligentPAPM)
+                       main.btnGetPAAndPMFromDevice.PerformClick()
+                       Assert.Equal("Continuous serial data received.  Set MD=0?", Ui.Messages.Single())
+                       Assert.Equal("0.25", main.txtOldPA.Text)
+                   End Sub, FindAndSelect(0, {"ID: 01"}), Ui.Click("Yes"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ModeAboveOneIsSetToOneWhenTheOperatorAgrees()
+        Using New StandIn(Device01.Replace("MD=1", "MD=2"))
+            Ui.Run(Sub()
+                       Dim main = Ui.StartMain()
+                       PAPMPage(main, main.btnIntelligentPAPM)
+                       main.btnGetPAAndPMFromDevice.PerformClick()
+                       Assert.Equal("MD>1 detected.  Set MD=1?", Ui.Messages.Single())
+                       Dim port As New SydeLix.DQSerialIO
+                       port.OpenPort()
+                       Assert.Equal("1", port.GetParameter("MD"))
+                       port.ClosePort()
+                   End Sub, FindAndSelect(0), Ui.Click("Yes"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PublicCallsAnswerWithWhatTheDeviceComputes()
+        Using New StandIn(Device01)
+            Ui.Run(Sub()
+                       Dim port As New SydeLix.DQSerialIO
+                       Assert.True(port.OpenPort())
+                       Assert.Equal("0.25", port.GetParameter("PA"))
+                       Assert.Equal("1.5", port.SetParameter("EW", "PA", "1.5"))
+                       Assert.Equal("16.02900", port.TakeMeasurement())
+                       Dim report As String = port.GetIFReport(2)
+                       Assert.Contains("PA =1.5", report)
+                       Assert.True(report.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries).Length > 2)
+                       port.DevID = "05"
+                       Assert.Equal("", port.GetParameter("PA"))
+                       Assert.False(port.Success)
+                       Assert.Equal("Serial timeout", port.SerialErrorMessage)
+                       port.ClosePort()
+                   End Sub)
+        End Using
+    End Sub
+
+End Class
