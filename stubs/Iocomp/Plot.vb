@@ -82,16 +82,17 @@ Namespace Iocomp.Instrumentation.Plotting
                 For k = 0 To CInt(Math.Round((y1 - y0) / yStep))
                     Dim p As PointF = toScreen(x0, y0 + k * yStep)
                     g.DrawLine(Pens.Black, p.X - 4, p.Y, p.X, p.Y)
-                    g.DrawString((y0 + k * yStep).ToString("G6"), Font, Brushes.Black, p.X - 42, p.Y - 7, centre)
+                    g.DrawString((y0 + k * yStep).ToString("G6"), Font, Brushes.Black, p.X - 6 - g.MeasureString((y0 + k * yStep).ToString("G6"), Font).Width, p.Y - 7)
                 Next
                 g.DrawString(XAxes(0).Title.Text, Font, Brushes.Black, area.Left + area.Width / 2.0F, area.Bottom + 24, centre)
                 Dim state = g.Save()
-                g.TranslateTransform(12, area.Top + area.Height / 2.0F)
+                g.TranslateTransform(2, area.Top + area.Height / 2.0F)
                 g.RotateTransform(-90)
                 g.DrawString(YAxes(0).Title.Text, Font, Brushes.Black, 0, 0, centre)
                 g.Restore(state)
             End Using
 
+            g.SetClip(area)
             For Each channel In Channels.Where(Function(c) c.Trace.Visible AndAlso c.Points.Count > 0)
                 Dim screen As PointF() = channel.Points.Select(Function(p) toScreen(p.X, p.Y)).ToArray()
                 Using pen As New Pen(channel.Color, 2)
