@@ -68,9 +68,7 @@ Public Class CalculationTests
         Ui.Run(Sub()
                    Dim main = Ui.StartMain()
                    EnterLine(main, main.btnIntelligentPAPM)
-                   main.btnNext.PerformClick()
-                   main.btnOffsetAdjustment.PerformClick()
-                   main.btnNext.PerformClick()
+                   CalculationPage(main, main.btnOffsetAdjustment)
                    Assert.True(main.pnlCalculateNewPAPM.Visible)
                    Assert.Equal("Offset", main.lblCorrectionTypePAPM.Text)
                    main.txtOldPA.Text = "0.5"
@@ -95,9 +93,7 @@ Public Class CalculationTests
         Ui.Run(Sub()
                    Dim main = Ui.StartMain()
                    EnterLine(main, main.btnTransducerC1T1)
-                   main.btnNext.PerformClick()
-                   main.btnOffsetAdjustment.PerformClick()
-                   main.btnNext.PerformClick()
+                   CalculationPage(main, main.btnOffsetAdjustment)
                    Assert.True(main.pnlCalculateNewC1T1.Visible)
                    Assert.False(main.btnGetC1T1D1FromDevice.Enabled)
                    main.txtOldC1.Text = "100"
@@ -116,9 +112,7 @@ Public Class CalculationTests
         Ui.Run(Sub()
                    Dim main = Ui.StartMain()
                    EnterLine(main, main.btnIntelligentC1T1)
-                   main.btnNext.PerformClick()
-                   main.btnOffsetAdjustment.PerformClick()
-                   main.btnNext.PerformClick()
+                   CalculationPage(main, main.btnOffsetAdjustment)
                    main.txtOldC1.Text = "100"
                    main.txtOldT1.Text = "x"
                    main.txtD1.Text = "0"
@@ -133,9 +127,7 @@ Public Class CalculationTests
         Ui.Run(Sub()
                    Dim main = Ui.StartMain()
                    EnterLine(main, main.btnIntelligentC1T1)
-                   main.btnNext.PerformClick()
-                   main.btnOffsetSpanAdjustment.PerformClick()
-                   main.btnNext.PerformClick()
+                   CalculationPage(main, main.btnOffsetSpanAdjustment)
                    Dim pages As New List(Of Panel)
                    For Each page In {main.pnlCalculateNewC1T1, main.pnlConformance, main.pnlSummary, main.pnlData, main.pnlCalibrationType}
                        Assert.True(page.Visible)

@@ -3,13 +3,6 @@ Public Class DatabaseTests
 
     Private Shared ReadOnly transferFile As String = IO.Path.Combine(DataFolder, "dqlog.txt")
 
-    Private Shared Sub C1T1Calculated(ByVal main As SydeLix.frmMain, ByVal typeButton As Button)
-        EnterLine(main, typeButton)
-        main.btnNext.PerformClick()
-        main.btnOffsetAdjustment.PerformClick()
-        main.btnNext.PerformClick()
-    End Sub
-
     ''' <summary>Answers the transducer's dialog: an illegal SN first, which it refuses, then these values.</summary>
     Private Shared Function TypeParameters() As Action(Of Form)
         Return Ui.Dialog(Of SydeLix.diaUserInputDatabaseFile)(
@@ -35,7 +28,8 @@ Public Class DatabaseTests
         IO.File.Delete(transferFile)
         Ui.Run(Sub()
                    Dim main = Ui.StartMain()
-                   C1T1Calculated(main, main.btnTransducerC1T1)
+                   EnterLine(main, main.btnTransducerC1T1)
+                   CalculationPage(main, main.btnOffsetAdjustment)
                    main.txtOldC1.Text = "100"
                    main.txtOldT1.Text = "30"
                    main.txtD1.Text = "0.01"
@@ -56,7 +50,8 @@ Public Class DatabaseTests
                           "T1=29.8 T2=0.5 T3=61.2 T4=0 T5=0 UN=1 PA=0.25 PM=1.002 MN=DQ-100 PO=0 MD=1")
             Ui.Run(Sub()
                        Dim main = Ui.StartMain()
-                       C1T1Calculated(main, main.btnIntelligentPAPM)
+                       EnterLine(main, main.btnIntelligentPAPM)
+                       CalculationPage(main, main.btnOffsetAdjustment)
                        main.txtOldPA.Text = "0.25"
                        main.txtOldPM.Text = "1.002"
                        main.btnCalculatePAPM.PerformClick()

@@ -36,19 +36,13 @@ Public Class DeviceTests
             End Sub)
     End Function
 
-    Private Shared Sub PAPMPage(ByVal main As SydeLix.frmMain, ByVal typeButton As Button)
-        EnterLine(main, typeButton)
-        main.btnNext.PerformClick()
-        main.btnOffsetSpanAdjustment.PerformClick()
-        main.btnNext.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub FindDevicesListsTheLoopAndGetReadsTheSelectedDeviceAtOnce()
         Using New StandIn(Device01 & " " & Device02)
             Ui.Run(Sub()
                        Dim main = Ui.StartMain()
-                       PAPMPage(main, main.btnIntelligentPAPM)
+                       EnterLine(main, main.btnIntelligentPAPM)
+                       CalculationPage(main, main.btnOffsetSpanAdjustment)
                        main.btnGetPAAndPMFromDevice.PerformClick()
                        Assert.Equal({"-0.5", "0.998"}, {main.txtOldPA.Text, main.txtOldPM.Text})
                    End Sub, FindAndSelect(1, {"ID: 01", "ID: 02"}))
@@ -60,7 +54,8 @@ Public Class DeviceTests
         Using New StandIn("")
             Ui.Run(Sub()
                        Dim main = Ui.StartMain()
-                       PAPMPage(main, main.btnIntelligentC1T1)
+                       EnterLine(main, main.btnIntelligentC1T1)
+                       CalculationPage(main, main.btnOffsetSpanAdjustment)
                        main.btnGetC1T1D1FromDevice.PerformClick()
                        Assert.Equal("", main.txtOldC1.Text)
                    End Sub,
@@ -86,7 +81,8 @@ Public Class DeviceTests
         Using New StandIn(Device01)
             Ui.Run(Sub()
                        Dim main = Ui.StartMain()
-                       PAPMPage(main, main.btnIntelligentC1T1)
+                       EnterLine(main, main.btnIntelligentC1T1)
+                       CalculationPage(main, main.btnOffsetSpanAdjustment)
                        main.btnGetC1T1D1FromDevice.PerformClick()
                        Assert.Equal({"-1234.5", "29.8", "0.03"}, {main.txtOldC1.Text, main.txtOldT1.Text, main.txtD1.Text})
                        Assert.True(main.btnCalculateNewC1T1.Enabled)
@@ -99,7 +95,8 @@ Public Class DeviceTests
         Using New StandIn(Device01)
             Ui.Run(Sub()
                        Dim main = Ui.StartMain()
-                       PAPMPage(main, main.btnIntelligentPAPM)
+                       EnterLine(main, main.btnIntelligentPAPM)
+                       CalculationPage(main, main.btnOffsetSpanAdjustment)
                        main.btnGetPAAndPMFromDevice.PerformClick()
                        main.btnCalculatePAPM.PerformClick()
                        Dim written As String() = {main.txtNewPA.Text, main.txtNewPM.Text}
@@ -118,7 +115,8 @@ Public Class DeviceTests
         Using New StandIn(Device01 & " continuous")
             Ui.Run(Sub()
                        Dim main = Ui.StartMain()
-                       PAPMPage(main, main.btnIntelligentPAPM)
+                       EnterLine(main, main.btnIntelligentPAPM)
+                       CalculationPage(main, main.btnOffsetSpanAdjustment)
                        main.btnGetPAAndPMFromDevice.PerformClick()
                        Assert.Equal("Continuous serial data received.  Set MD=0?", Ui.Messages.Single())
                        Assert.Equal("0.25", main.txtOldPA.Text)
@@ -131,7 +129,8 @@ Public Class DeviceTests
         Using New StandIn(Device01.Replace("MD=1", "MD=2"))
             Ui.Run(Sub()
                        Dim main = Ui.StartMain()
-                       PAPMPage(main, main.btnIntelligentPAPM)
+                       EnterLine(main, main.btnIntelligentPAPM)
+                       CalculationPage(main, main.btnOffsetSpanAdjustment)
                        main.btnGetPAAndPMFromDevice.PerformClick()
                        Assert.Equal("MD>1 detected.  Set MD=1?", Ui.Messages.Single())
                        Dim port As New SydeLix.DQSerialIO

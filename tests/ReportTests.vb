@@ -25,19 +25,13 @@ Public Class ReportTests
         Throw New TimeoutException("no PDF printed in " & pdfFolder)
     End Function
 
-    Private Shared Sub CalculatedPage(ByVal main As SydeLix.frmMain, ByVal typeButton As Button, ParamArray points() As Double)
-        EnterPoints(main, typeButton, "100", points)
-        main.btnNext.PerformClick()
-        main.btnOffsetSpanAdjustment.PerformClick()
-        main.btnNext.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub PAPMReportPrintsDataCorrectionAndCoefficients()
         Dim main As SydeLix.frmMain = Nothing
         Dim report As String = PrintedText(Sub()
                                                main = Ui.StartMain()
-                                               CalculatedPage(main, main.btnIntelligentPAPM, 0, 0.02, 30, 30.04, 60, 60.05, 100, 100.08)
+                                               EnterPoints(main, main.btnIntelligentPAPM, "100", 0, 0.02, 30, 30.04, 60, 60.05, 100, 100.08)
+                                               CalculationPage(main, main.btnOffsetSpanAdjustment)
                                                main.txtOldPA.Text = "0.5"
                                                main.txtOldPM.Text = "1"
                                                main.btnCalculatePAPM.PerformClick()
@@ -61,7 +55,8 @@ Public Class ReportTests
         Next
         Dim report As String = PrintedText(Sub()
                                                main = Ui.StartMain()
-                                               CalculatedPage(main, main.btnTransducerC1T1, points.ToArray())
+                                               EnterPoints(main, main.btnTransducerC1T1, "100", points.ToArray())
+                                               CalculationPage(main, main.btnOffsetSpanAdjustment)
                                                main.txtOldC1.Text = "-1234.5"
                                                main.txtOldT1.Text = "29.8"
                                                main.txtD1.Text = "0.03"
@@ -79,7 +74,8 @@ Public Class ReportTests
     Public Sub EmptySerialNumberPrintsNothing()
         Ui.Run(Sub()
                    Dim main = Ui.StartMain()
-                   CalculatedPage(main, main.btnIntelligentPAPM, 0, 0.02, 100, 100.08)
+                   EnterPoints(main, main.btnIntelligentPAPM, "100", 0, 0.02, 100, 100.08)
+                   CalculationPage(main, main.btnOffsetSpanAdjustment)
                    main.txtOldPA.Text = "0.5"
                    main.txtOldPM.Text = "1"
                    main.btnCalculatePAPM.PerformClick()

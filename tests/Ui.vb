@@ -154,6 +154,13 @@ Public Module OperatorSteps
         EnterPoints(main, typeButton, "100", 0, 0.02, 50, 50.05, 100, 100.08)
     End Sub
 
+    ''' <summary>From the entered points, through the summary and this correction, to the page of new coefficients.</summary>
+    Public Sub CalculationPage(ByVal main As SydeLix.frmMain, ByVal correction As Button)
+        main.btnNext.PerformClick()
+        correction.PerformClick()
+        main.btnNext.PerformClick()
+    End Sub
+
     Public Function Lines(ByVal box As TextBox) As String()
         Return box.Text.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
     End Function
