@@ -2,18 +2,18 @@
 Public Class StandIn
     Implements IDisposable
 
-    Private ReadOnly loop1 As Process
+    Private ReadOnly deviceLoop As Process
 
     Public Sub New(ByVal devices As String)
-        loop1 = Process.Start(New ProcessStartInfo("mono", "DeviceStandIn.exe COM1 " & devices) With {
+        deviceLoop = Process.Start(New ProcessStartInfo("mono", "DeviceStandIn.exe COM1 " & devices) With {
             .UseShellExecute = False, .RedirectStandardOutput = True})
         ' It says so once COM1 is linked.
-        loop1.StandardOutput.ReadLine()
+        deviceLoop.StandardOutput.ReadLine()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        loop1.Kill()
-        loop1.WaitForExit()
+        deviceLoop.Kill()
+        deviceLoop.WaitForExit()
     End Sub
 
 End Class
