@@ -351,8 +351,9 @@ Public Class DQSerialIO
     ' ******************************************************************************
     Public Function OpenPort() As Boolean
         Try
-            ' This replaces comPort with a new object from OpenSerialPort. On failure,
-            ' portCurrentlyOpen is left as it was.
+            ' A port this object holds open is closed first, then comPort is replaced with a
+            ' new object from OpenSerialPort.
+            ClosePort()
             comPort = My.Computer.Ports.OpenSerialPort("COM" & comPortNum, baudRate)
             OpenPort = True
 
@@ -534,6 +535,7 @@ Public Class DQSerialIO
                 ' at different rates.
                 If (strBuffer.Length > 1) Then
                     'Look for "?" if there is a baud mismatch.
+                    incorrectBaud = 0
                     For i = 0 To (strBuffer.Length - 1)
                         'Sometimes Chr(0) is received in place of "?".
                         If ((strBuffer.Substring(i, 1) = "?") Or (Asc(strBuffer.Substring(i, 1)) = 0)) Then
@@ -585,7 +587,8 @@ Public Class DQSerialIO
                 Application.DoEvents()
                 SendSimpleCommand(measType)
                 response = GetResponse()
-                If Not serialSuccess Then
+                ' A timeout is sent again while retries remain, and reported on the last pass.
+                If Not serialSuccess And retryCount + 1 = retries Then
                     Throw New Exception(ErrMessage)
                 End If
                 ' Only the command echo came back.
@@ -596,6 +599,9 @@ Public Class DQSerialIO
                     TakeMeasurement = response
                 Else
                     TakeMeasurement = ParseMeasurementResponse(response)
+                    If Not serialSuccess Then
+                        Throw New Exception(ErrMessage)
+                    End If
                     Exit Do
                 End If
                 retryCount = retryCount + 1
@@ -682,7 +688,8 @@ Public Class DQSerialIO
                 Application.DoEvents()
                 SendSimpleCommand(parameter)
                 response = GetQueryResponse()
-                If Not serialSuccess Then
+                ' A timeout is sent again while retries remain, and reported on the last pass.
+                If Not serialSuccess And retryCount + 1 = retries Then
                     Throw New Exception(ErrMessage)
                 End If
                 If response <> "" Then
@@ -699,7 +706,8 @@ Public Class DQSerialIO
                 retryCount = retryCount + 1
             Loop Until retryCount = retries
 
-            If Not (retries = 0) And retryCount = retries Then
+            ' Every pass got a reply that did not parse.
+            If retryCount = retries Then
                 Throw New Exception(ErrMessage)
             End If
             serialSuccess = True        ' Set object global.
@@ -755,6 +763,7 @@ Public Class DQSerialIO
 
                 If (strBuffer.Length > 1) Then
                     'Look for "?" if there is a baud mismatch.
+                    incorrectBaud = 0
                     For i = 0 To (strBuffer.Length - 1)
                         'Sometimes Chr(0) is received in place of "?".
                         If ((strBuffer.Substring(i, 1) = "?") Or (Asc(strBuffer.Substring(i, 1)) = 0)) Then
@@ -1256,6 +1265,7 @@ Public Class DQSerialIO
 
                 If (strBuffer.Length > 1) Then
                     'Look for "?" if there is a baud mismatch.
+                    incorrectBaud = 0
                     For pos = 0 To (strBuffer.Length - 1)
                         'Sometimes Chr(0) is received in place of "?".
                         If ((strBuffer.Substring(pos, 1) = "?") Or (Asc(strBuffer.Substring(pos, 1)) = 0)) Then
@@ -1360,10 +1370,10 @@ Public Class DQSerialIO
                                         deviceID = ThisSlave
                                         Dim setResponse As String = SetParameter("EW", "MD", "0")
 
-                                        ' If the reply lacks this device's MD header, one more
-                                        ' line is read to take it off the port. Its content is
-                                        ' not used.
-                                        If Not setResponse.Contains("*00" & ThisSlave & "MD") Then
+                                        ' SetParameter returns the value of the line it read. If
+                                        ' that was not this device's MD=0 reply, one more line is
+                                        ' read to take it off the port. Its content is not used.
+                                        If setResponse <> "0" Then
                                             setResponse = GetResponse()
                                         End If
                                         StopSlaves = StopSlaves & deviceID & "|"
@@ -1456,6 +1466,7 @@ Public Class DQSerialIO
 
                 If (strBuffer.Length > 1) Then
                     'Look for "?" if there is a baud mismatch.
+                    incorrectBaud = 0
                     For pos = 0 To (strBuffer.Length - 1)
                         'Sometimes Chr(0) is received in place of "?".
                         If ((strBuffer.Substring(pos, 1) = "?") Or (Asc(strBuffer.Substring(pos, 1)) = 0)) Then

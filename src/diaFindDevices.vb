@@ -85,6 +85,7 @@ Public Class diaFindDevices
         Else
             MsgBox("No COM ports available.")
         End If
+        btnFindDevice.Enabled = cboComPort.Items.Count > 0
 
         comPort.FindDevicesStatusControl = txtStatus
     End Sub
@@ -93,6 +94,8 @@ Public Class diaFindDevices
         Dim i As Integer
 
         NumberOfDevicesFound = 0
+        ' A Cancel pressed while no search ran does not count against this one.
+        searchCancelled = False
         txtStatus.Clear()
         lstDevicesFound.Items.Clear()
         btnFindDevice.Enabled = False

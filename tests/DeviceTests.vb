@@ -77,6 +77,45 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub CancelPressedBetweenSearchesLeavesTheNextSearchItsDevices()
+        Using New StandIn(Device01)
+            Ui.Run(Sub()
+                       Dim main = Ui.StartMain()
+                       EnterLine(main, main.btnIntelligentPAPM)
+                       CalculationPage(main, main.btnOffsetSpanAdjustment)
+                       main.btnGetPAAndPMFromDevice.PerformClick()
+                       Assert.Equal("0.25", main.txtOldPA.Text)
+                   End Sub,
+                   Ui.Dialog(Of SydeLix.diaFindDevices)(
+                       Sub(dialog)
+                           dialog.btnFindDevice.PerformClick()
+                           dialog.btnCancel.PerformClick()
+                           FindAndSelect(0, {"ID: 01"})(dialog)
+                       End Sub))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WithoutPortsFindDevicesCannotBeStarted()
+        IO.File.Delete("COM1")
+        Ui.Run(Sub()
+                   SydeLix.My.MyProject.Forms.diaFindDevices = Nothing
+                   Dim main = Ui.StartMain()
+                   EnterLine(main, main.btnIntelligentPAPM)
+                   CalculationPage(main, main.btnOffsetSpanAdjustment)
+                   main.btnGetPAAndPMFromDevice.PerformClick()
+                   Assert.Equal({"No COM ports available."}, Ui.Messages)
+               End Sub,
+               Ui.Click("OK"),
+               Ui.Dialog(Of SydeLix.diaFindDevices)(
+                   Sub(dialog)
+                       dialog.btnFindDevice.PerformClick()
+                       Assert.False(dialog.btnFindDevice.Enabled)
+                       dialog.Close()
+                   End Sub))
+    End Sub
+
+    <Fact>
     Public Sub GetC1T1D1FillsTheBoxesFromTheDevice()
         Using New StandIn(Device01)
             Ui.Run(Sub()
@@ -157,6 +196,37 @@ Public Class DeviceTests
                        Assert.Equal("", port.GetParameter("PA"))
                        Assert.False(port.Success)
                        Assert.Equal("Serial timeout", port.SerialErrorMessage)
+                       port.ClosePort()
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RepliesHoldingAQuestionMarkAreTakenWhenTheyArriveSlowly()
+        Using New StandIn(Device01 & " VR=?1.00 SN=?1234 slow")
+            Ui.Run(Sub()
+                       Dim port As New SydeLix.DQSerialIO With {.DevID = "99"}
+                       port.OpenPort()
+                       port.SendSimpleCommand("VR")
+                       Assert.Equal("*0001VR=?1.00" & vbCrLf & "*9900VR" & vbCrLf, port.Get99CommandResponse("VR"))
+                       port.DevID = "01"
+                       Assert.Equal("?1234", port.GetParameter("SN"))
+                       port.SendSimpleCommand("SN")
+                       Assert.Equal("*0001SN=?1234" & vbCrLf, port.GetResponse())
+                       port.ClosePort()
+                   End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RetriesSendAgainWhatTheLoopLost()
+        Using New StandIn(Device01 & " lossy")
+            Ui.Run(Sub()
+                       Dim port As New SydeLix.DQSerialIO With {.NumRetries = 1}
+                       port.OpenPort()
+                       Assert.Equal("0.25", port.GetParameter("PA"))
+                       Assert.Equal("14.77900", port.TakeMeasurement())
+                       Assert.True(port.Success)
                        port.ClosePort()
                    End Sub)
         End Using

@@ -5,7 +5,8 @@
 ' It opens a pseudo-terminal and links it as LINK (e.g. COM1 in the folder the program runs in).
 ' DEVICES is a list of words, or names of files holding such words: a two-digit ID starts a new
 ' device, NAME=VALUE sets one of its parameters and "continuous" makes it send readings unasked
-' until MD=0 is written to it.
+' until MD=0 is written to it. "slow" sends every answer a character at a time, as a slow line
+' does, and "lossy" loses every other command on the loop, the first among them.
 '
 ' The protocol is the one DQSerialIO writes and parses: a command "*<id>00<cmd>" CRLF travels
 ' the loop; the device with that ID answers "*00<id>..." CRLF in its place, a command to ID 99
@@ -94,11 +95,20 @@ Module Program
     Private ReadOnly devices As New List(Of Device)
     Private ReadOnly writeLock As New Object
     Private master As Integer
+    Private slow As Boolean
+    Private lossy As Boolean
 
     Private Sub Send(ByVal text As String)
         Dim bytes() As Byte = Encoding.GetEncoding(28591).GetBytes(text)
         SyncLock writeLock
-            write(master, bytes, New IntPtr(bytes.Length))
+            If Not slow Then
+                write(master, bytes, New IntPtr(bytes.Length))
+                Return
+            End If
+            For Each character In bytes
+                write(master, {character}, New IntPtr(1))
+                Thread.Sleep(5)
+            Next
         End SyncLock
     End Sub
 
@@ -128,6 +138,10 @@ Module Program
         For Each word In args.Skip(1).SelectMany(Function(a) If(File.Exists(a), File.ReadAllText(a).Split({" "c, vbTab(0), vbCr(0), vbLf(0)}, StringSplitOptions.RemoveEmptyEntries), {a}))
             If word.Length = 2 AndAlso IsNumeric(word) Then
                 devices.Add(New Device With {.ID = word})
+            ElseIf word = "slow" Then
+                slow = True
+            ElseIf word = "lossy" Then
+                lossy = True
             ElseIf word = "continuous" Then
                 devices.Last().Continuous = True
             ElseIf word.Contains("=") Then
@@ -165,6 +179,7 @@ Module Program
 
         Dim buffer(1023) As Byte
         Dim pending As String = ""
+        Dim lost As Boolean
         Do
             Dim count As Integer = read(master, buffer, New IntPtr(buffer.Length)).ToInt32()
             If count <= 0 Then
@@ -175,7 +190,8 @@ Module Program
             Do While pending.Contains(vbLf)
                 Dim line As String = pending.Substring(0, pending.IndexOf(vbLf)).TrimEnd(vbCr(0))
                 pending = pending.Substring(pending.IndexOf(vbLf) + 1)
-                Send(PassAroundLoop(line))
+                lost = lossy And Not lost
+                If Not lost Then Send(PassAroundLoop(line))
             Loop
         Loop
     End Sub
