@@ -307,7 +307,7 @@ Partial Public Class frmMain
         End If
 
         success = Double.TryParse(txtFullScalePressure.Text, fullScale)
-        If Not success Then
+        If Not success Or fullScale <= 0.0 Then
             MsgBox("Illegal full scale pressure value")
             Exit Sub
         End If
@@ -553,6 +553,7 @@ Partial Public Class frmMain
     Private Sub btnNoAdjustment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNoAdjustment.Click
 
         ChangePage(3, True, True)
+        txtConformanceList.Clear()
 
         ' UpdateConformanceList switches on correctionType and reads the corrected values, so the
         ' type is set and the correction applied before the list is built.

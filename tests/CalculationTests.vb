@@ -48,6 +48,10 @@ Public Class CalculationTests
                    Assert.Equal({"0.0200", "-0.0600"}, {main.lblConformanceOffset.Text, main.lblConformanceSpan.Text})
                    Assert.Equal("  3       100.00000       100.00000          0.0000", Lines(main.txtConformanceList)(2))
                    Assert.True(main.pnlConformance.Visible)
+
+                   main.btnPrevious.PerformClick()
+                   main.btnNoAdjustment.PerformClick()
+                   Assert.Equal(3, Lines(main.txtConformanceList).Length)
                End Sub)
     End Sub
 
