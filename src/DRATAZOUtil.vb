@@ -55,7 +55,9 @@ Module DRATAZOUtil
         Dim decimalString As String
         Dim pointLoc As Integer
 
-        decimalString = number.ToString()
+        ' A fixed-point pattern keeps small values out of exponent notation (0.000015, not 1.5E-05).
+        ' 339 places reach the smallest Double, about 4.9E-324, with its 15 significant digits.
+        decimalString = number.ToString("0." & New String("#"c, 339))
         pointLoc = decimalString.IndexOf(".")
 
         Try

@@ -348,7 +348,7 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Opens port, gets old PA and PM, sets PA and PM text boxes, closes port.
+    ''' Opens port, gets old PA and PM, closes port, sets PA and PM text boxes.
     ''' </summary>
     Private Sub GetOldPAPM()
 
@@ -360,6 +360,7 @@ Partial Public Class frmMain
 
         Dim pa As String = comport.GetParameter("PA")
         Dim pm As String = comport.GetParameter("PM")
+        comport.ClosePort()
 
         Me.txtOldPA.Text = pa
         Me.txtOldPM.Text = pm
@@ -374,12 +375,10 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        comport.ClosePort()
-
     End Sub
 
     ''' <summary>
-    '''  Opens port, gets old C1 and T1, sets text boxes, closes port.
+    '''  Opens port, gets old C1 and T1, closes port, sets text boxes.
     ''' </summary>
     Private Sub GetOldC1T1D1()
 
@@ -392,6 +391,7 @@ Partial Public Class frmMain
         Dim c1 As String = comport.GetParameter("C1")
         Dim t1 As String = comport.GetParameter("T1")
         Dim d1 As String = comport.GetParameter("D1")
+        comport.ClosePort()
 
         Me.txtOldC1.Text = c1
         Me.txtOldT1.Text = t1
@@ -414,8 +414,6 @@ Partial Public Class frmMain
             MsgBox("Illegal D1 value.")
             Exit Sub
         End If
-
-        comport.ClosePort()
 
     End Sub
 
