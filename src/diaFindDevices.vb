@@ -94,7 +94,8 @@ Public Class diaFindDevices
         Dim i As Integer
 
         NumberOfDevicesFound = 0
-        ' A Cancel pressed while no search ran does not count against this one.
+        ' Cleared here, so neither an earlier cancelled search nor a Cancel pressed while no
+        ' search ran counts against this one.
         searchCancelled = False
         txtStatus.Clear()
         lstDevicesFound.Items.Clear()
@@ -130,8 +131,6 @@ Public Class diaFindDevices
             portNum = CInt(cboComPort.Text.Substring(3))
         Else
             txtStatus.Text = "Search cancelled."
-            ' Reset here so the next search is not reported as cancelled.
-            searchCancelled = False
         End If
 
         btnFindDevice.Enabled = True
@@ -146,7 +145,7 @@ Public Class diaFindDevices
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         comPort.AbortFindDevices()
-        ' Read by btnFindDevice_Click once FindDevices returns, and cleared there.
+        ' Read by btnFindDevice_Click once FindDevices returns, and cleared when a search starts.
         searchCancelled = True
     End Sub
 
