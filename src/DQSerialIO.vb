@@ -777,7 +777,7 @@ Public Class DQSerialIO
 
                 ' The timeout fits CInt for every allowed setting. The largest case, 300 baud
                 ' with 98 devices, is 10 / 300 × 5 × 98 + 3 ≈ 19.3 s, or 193,333,333 ticks.
-                If (DateTime.Now.Ticks() > (m_LastData + CInt(ParameterSetGetTimeout * 10000000))) Then
+                If (DateTime.Now.Ticks() > (m_LastData + CInt(ParameterSetGetTimeout * TICKS_PER_SECOND))) Then
                     Throw New Exception("Serial timeout")
                 End If
             Loop Until serialSuccess = True
@@ -1178,10 +1178,9 @@ Public Class DQSerialIO
                                             ' userChoseStopContinuousData stays True, and later
                                             ' devices get MD=1 without a prompt.
                                             If userChoseStopContinuousData = False Then
-                                                ' 6 is the value of MsgBoxResult.Yes.
                                                 answer = MsgBox("MD>1 detected.  Set MD=1?", MsgBoxStyle.YesNo)
                                             End If
-                                            If (answer = 6 Or userChoseStopContinuousData = True) Then
+                                            If (answer = MsgBoxResult.Yes Or userChoseStopContinuousData = True) Then
                                                 userChoseStopContinuousData = True
                                                 SetParameter("EW", "MD", "1")
                                             Else

@@ -161,7 +161,7 @@ Partial Public Class frmMain
         ReDim pErr(calData.DataPointCount - 1)
         ReDim pCorr(calData.DataPointCount - 1)
 
-        If correctionType = 0 Then
+        If correctionType = CORRECTION_TYPE_OFFSET Then
             ' calibrate condition - remove average offset error
             For n = 0 To calData.DataPointCount - 1
                 calData.GetDataPoint(n + 1, ap, ip)
@@ -174,7 +174,7 @@ Partial Public Class frmMain
         End If
 
         ' With a single point this block is skipped, so pErr and pCorr keep the zeros from ReDim.
-        If correctionType = 1 And calData.DataPointCount > 1 Then
+        If correctionType = CORRECTION_TYPE_OFFSET_AND_SPAN And calData.DataPointCount > 1 Then
             For n = 0 To calData.DataPointCount - 1
                 calData.GetDataPoint(n + 1, ap, ip)
                 ' remove XA and XB conformance correction based on fit
@@ -186,7 +186,7 @@ Partial Public Class frmMain
         End If
 
         
-        If correctionType = 2 Then
+        If correctionType = CORRECTION_TYPE_NO_CORRECTION Then
             For n = 0 To calData.DataPointCount - 1
                 calData.GetDataPoint(n + 1, ap, ip)
                 pErr(n) = pRaw(n)
@@ -194,7 +194,7 @@ Partial Public Class frmMain
             Next n
         End If
 
-        If correctionType = 1 And calData.DataPointCount > 1 Then
+        If correctionType = CORRECTION_TYPE_OFFSET_AND_SPAN And calData.DataPointCount > 1 Then
             ' min and max start at 0, so the span is always measured from zero pressure, matching
             ' the wording of the prompt. For example, with full scale 100, points from 20 to 60
             ' give a span of 60, which is under 80 and prompts; points from 50 to 100 give 100 and
@@ -216,7 +216,7 @@ Partial Public Class frmMain
                 If MsgBox("Caution: measured pressure values cover less than 80 percent from 0 to full scale pressure. Adjust span anyway?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                     ' Answering No returns to the data page with Next enabled and Previous
                     ' disabled.
-                    ChangePage(1, True, False)
+                    ChangePage(PAGE_DATA, True, False)
                 End If
             End If
         End If
@@ -277,10 +277,10 @@ Partial Public Class frmMain
     Private Sub CalculateAdjustedPAPM(ByVal oldPA As Double, ByVal oldPM As Double)
         ' adjustedPA and adjustedPM are class parameters
         Select Case correctionType
-            Case 0
+            Case CORRECTION_TYPE_OFFSET
                 adjustedPA = oldPA - averageOffset * fullScale / 100 / oldPM
                 adjustedPM = oldPM
-            Case 1
+            Case CORRECTION_TYPE_OFFSET_AND_SPAN
                 adjustedPA = oldPA - XA / oldPM
                 ' The slope of the fit is removed by dividing PM by it.
                 adjustedPM = oldPM / XB
@@ -299,7 +299,7 @@ Partial Public Class frmMain
 
         ' adjustedT1 and adjustedC1 are class parameters
         Select Case correctionType
-            Case 0
+            Case CORRECTION_TYPE_OFFSET
                 dPoff = -(averageOffset * fullScale / 100)
                 ' deltaT is +0.2 or -0.2, taking the sign of oldC1.
                 deltaT = 0.2 * Math.Abs(oldC1) / oldC1
@@ -307,7 +307,7 @@ Partial Public Class frmMain
                 ' T1 is 30.003 and the new C1 is 99.98.
                 adjustedT1 = oldT1 - dPoff * oldT1 / (2 * oldC1)
                 adjustedC1 = oldC1 + dPoff * (1 + 2 * D1 - 2 * D1 * deltaT) / (1 - D1 * deltaT)
-            Case 1
+            Case CORRECTION_TYPE_OFFSET_AND_SPAN
                 dPoff = -XA
                 deltaT = 0.2 * Math.Abs(oldC1) / oldC1
                 adjustedT1 = oldT1 - dPoff * oldT1 / (2 * oldC1)
@@ -340,23 +340,23 @@ Partial Public Class frmMain
         CalculateAdjustedPAPM(oldPA, oldPM)
 
         Select Case correctionType
-            Case 2      ' no calibration
+            Case CORRECTION_TYPE_NO_CORRECTION      ' no calibration
                 txtNewPA.Text = "N/A"
                 txtNewPM.Text = "N/A"
-            Case 0      ' offset only
+            Case CORRECTION_TYPE_OFFSET      ' offset only
                 txtNewPA.Text = FormatNumberNDigits(adjustedPA, 7)
                 ' The offset-only correction leaves PM unchanged, so no new PM is shown.
                 txtNewPM.Text = "N/A"
-            Case 1      ' offset and span
+            Case CORRECTION_TYPE_OFFSET_AND_SPAN      ' offset and span
                 txtNewPA.Text = FormatNumberNDigits(adjustedPA, 7)
                 txtNewPM.Text = FormatNumberNDigits(adjustedPM, 7)
         End Select
         ' Writing to the device is offered only for deviceType 1.
-        If deviceType = 1 Then      ' DQ
+        If deviceType = DeviceTypeEnum.Intelligent Then      ' DQ
             btnWritePAAndPMToDevice.Enabled = True      ' able to write to device
         End If
         btnPrintPAPMReport.Enabled = True
-        If deviceType = 1 Then      ' DQ
+        If deviceType = DeviceTypeEnum.Intelligent Then      ' DQ
             btnSaveDatabaseTextFilePAPM.Enabled = True      ' dqlog file for DQ
         End If
     End Sub
@@ -381,17 +381,17 @@ Partial Public Class frmMain
         txtNewC1.Text = FormatNumberNDigits(adjustedC1, 7)
         txtNewT1.Text = FormatNumberNDigits(adjustedT1, 7)
         Select Case correctionType
-            Case 2
+            Case CORRECTION_TYPE_NO_CORRECTION
                 txtOffsetCorrection.Text = "N/A"
                 txtSpanCorrection.Text = "N/A"
-            Case 0
+            Case CORRECTION_TYPE_OFFSET
                 txtOffsetCorrection.Text = FormatNumberNDigits(dPoff, 7)
                 txtSpanCorrection.Text = "N/A"
-            Case 1
+            Case CORRECTION_TYPE_OFFSET_AND_SPAN
                 txtOffsetCorrection.Text = FormatNumberNDigits(dPoff, 7)
                 txtSpanCorrection.Text = FormatNumberNDigits(dPspan, 7)
         End Select
-        If deviceType = 1 Then
+        If deviceType = DeviceTypeEnum.Intelligent Then
             btnWriteC1T1ToDevice.Enabled = True     ' able to write to device
         End If
         btnPrintC1T1Report.Enabled = True
@@ -406,34 +406,34 @@ Partial Public Class frmMain
     Private Sub ChangePage(ByVal newPage As Integer, ByVal nextButtonEnabled As Boolean, ByVal previousButtonEnabled As Boolean)
         ' deactivate CURRENT page
         Select Case currentPage
-            Case 0
+            Case PAGE_CALIBRATION_TYPE
                 pnlCalibrationType.Visible = False
-            Case 1
+            Case PAGE_DATA
                 pnlData.Visible = False
-            Case 2
+            Case PAGE_SUMMARY
                 pnlSummary.Visible = False
-            Case 3
+            Case PAGE_CONFORMANCE
                 pnlConformance.Visible = False
-            Case 4
+            Case PAGE_CALCULATE_PA_PM
                 pnlCalculateNewPAPM.Visible = False
-            Case 5
+            Case PAGE_CALCULATE_C1_T1
                 pnlCalculateNewC1T1.Visible = False
         End Select
 
         ' initialize next page
         Select Case newPage
-            Case 0
+            Case PAGE_CALIBRATION_TYPE
                 pnlCalibrationType.Visible = True
                 Me.Text = "SydeLix          T8365-001 v. " + Application.ProductVersion
-            Case 1
+            Case PAGE_DATA
                 pnlData.Visible = True
-            Case 2
+            Case PAGE_SUMMARY
                 pnlSummary.Visible = True
-            Case 3
+            Case PAGE_CONFORMANCE
                 pnlConformance.Visible = True
-            Case 4
+            Case PAGE_CALCULATE_PA_PM
                 pnlCalculateNewPAPM.Visible = True
-            Case 5
+            Case PAGE_CALCULATE_C1_T1
                 pnlCalculateNewC1T1.Visible = True
             Case Else
                 MsgBox("Illegal new page.")
@@ -514,17 +514,17 @@ Partial Public Class frmMain
             Next
             report += LineEnd(1)
             Select Case correctionType
-                Case 2
+                Case CORRECTION_TYPE_NO_CORRECTION
                     report += "Offset Error:  " + Chr(9) + "N/A" + LineEnd(1)
                     report += "Span Error:    " + Chr(9) + "N/A" + LineEnd(2)
                     report += "Data as left (after no adjustment): " + LineEnd(2)
-                Case 0
+                Case CORRECTION_TYPE_OFFSET
                     ' Offset-only reports the average offset. Offset-and-span reports the fit
                     ' intercept instead.
                     report += "Offset Error:  " + Chr(9) + FormatNumber(averageOffset, 4, TriState.True, TriState.False, False) + " percent of full scale" + LineEnd(1)
                     report += "Span Error:    " + Chr(9) + "N/A" + LineEnd(2)
                     report += "Data as left (after offset adjustment): " + LineEnd(2)
-                Case 1
+                Case CORRECTION_TYPE_OFFSET_AND_SPAN
                     report += "Offset Error:  " + SpaceString(offset) + FormatNumber(offset, 4, TriState.True, TriState.False, False) + _
                         " percent of full scale" + LineEnd(1)
                     report += "Span Error:    " + SpaceString(-spanError) + FormatNumber(-spanError, 4, TriState.True, TriState.False, False) + _
@@ -554,11 +554,11 @@ Partial Public Class frmMain
             ' The RMS shown matches the correction: raw RMS for none, RMS about the average offset
             ' for offset only, and RMS about the fit for offset and span.
             Select Case correctionType
-                Case 2
+                Case CORRECTION_TYPE_NO_CORRECTION
                     report += "RMS conformance:  " + FormatNumber(RMSError, 4, TriState.True, TriState.False, False) + " percent of full scale"
-                Case 0
+                Case CORRECTION_TYPE_OFFSET
                     report += "RMS conformance:  " + FormatNumber(RMSOffset, 4, TriState.True, TriState.False, False) + " percent of full scale"
-                Case 1
+                Case CORRECTION_TYPE_OFFSET_AND_SPAN
                     report += "RMS conformance:  " + FormatNumber(RMSConformance, 4, TriState.True, TriState.False, False) + " percent of full scale"
             End Select
 
@@ -568,21 +568,21 @@ Partial Public Class frmMain
             report += "Old PA: " + SpaceString(oldPA) + FormatNumberNDigits(oldPA, 7) + LineEnd(1)
             report += "Old PM: " + SpaceString(oldPM) + FormatNumberNDigits(oldPM, 7) + LineEnd(2)
             Select Case correctionType
-                Case 2
+                Case CORRECTION_TYPE_NO_CORRECTION
                     report += "Adjustment: No correction" + LineEnd(2)
-                Case 0
+                Case CORRECTION_TYPE_OFFSET
                     report += "Adjustment: Offset" + LineEnd(2)
-                Case 1
+                Case CORRECTION_TYPE_OFFSET_AND_SPAN
                     report += "Adjustment: Offset and span" + LineEnd(2)
             End Select
             report += "New PA: " + SpaceString(newPA) + FormatNumberNDigits(newPA, 7) + LineEnd(1)
             report += "New PM: " + SpaceString(newPM) + FormatNumberNDigits(newPM, 7) + LineEnd(2)
             Select Case correctionType
-                Case 2
+                Case CORRECTION_TYPE_NO_CORRECTION
                     report += "Calibration correction:  None" + LineEnd(2)
-                Case 0
+                Case CORRECTION_TYPE_OFFSET
                     report += "Calibration correction:  Install new PA" + LineEnd(2)
-                Case 1
+                Case CORRECTION_TYPE_OFFSET_AND_SPAN
                     report += "Calibration correction:  Install new PA and PM" + LineEnd(2)
             End Select
             printer = New TextPrint(report)

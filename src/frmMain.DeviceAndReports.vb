@@ -64,17 +64,17 @@ Partial Public Class frmMain
             report &= LineEnd(1)
             ' depending on correction type, display appropriate correction type
             Select Case Me.correctionType
-                Case 2 ' no adjustment
+                Case CORRECTION_TYPE_NO_CORRECTION ' no adjustment
                     report &= "Offset Error:  " & vbTab & "N/A" & LineEnd(1)
                     report &= "Span Error:    " & vbTab & "N/A" & LineEnd(2)
                     report &= "Data as left (after no adjustment): " & LineEnd(2)
-                Case 0 ' offset
+                Case CORRECTION_TYPE_OFFSET ' offset
                     ' Offset-only correction reports averageOffset. Offset-and-span correction
                     ' reports the offset field instead.
                     report &= "Offset Error:  " & vbTab & FormatNumber(averageOffset, 4, TriState.True, TriState.False, TriState.False) & " percent of full scale" & LineEnd(1)
                     report &= "Span Error:    " & vbTab & "N/A" & LineEnd(2)
                     report &= "Data as left (after offset adjustment): " & LineEnd(2)
-                Case 1 ' offset and span
+                Case CORRECTION_TYPE_OFFSET_AND_SPAN ' offset and span
                     report &= "Offset Error:  " & SpaceString(Me.offset) & FormatNumber(Me.offset, 4, TriState.True, TriState.False, TriState.False) & " percent of full scale" & LineEnd(1)
                     ' The span error is printed with its sign reversed, and SpaceString is given
                     ' the same negated value so the padding matches the printed sign.
@@ -109,11 +109,11 @@ Partial Public Class frmMain
             ' The RMS figure printed depends on the adjustment: RMSError when there is none,
             ' RMSOffset for offset only, and RMSConformance for offset and span.
             Select Case Me.correctionType
-                Case 2
+                Case CORRECTION_TYPE_NO_CORRECTION
                     report &= "RMS conformance:  " & FormatNumber(Me.RMSError, 4, TriState.True, TriState.False, TriState.False) & " percent of full scale"
-                Case 0
+                Case CORRECTION_TYPE_OFFSET
                     report &= "RMS conformance:  " & FormatNumber(Me.RMSOffset, 4, TriState.True, TriState.False, TriState.False) & " percent of full scale"
-                Case 1
+                Case CORRECTION_TYPE_OFFSET_AND_SPAN
                     report &= "RMS conformance:  " & FormatNumber(Me.RMSConformance, 4, TriState.True, TriState.False, TriState.False) & " percent of full scale"
             End Select
             report &= LineEnd(2)
@@ -126,11 +126,11 @@ Partial Public Class frmMain
             report &= "Old T1:  " & FormatNumberNDigits(CDbl(oldT1), 7) & LineEnd(2)
 
             Select Case Me.correctionType
-                Case 2
+                Case CORRECTION_TYPE_NO_CORRECTION
                     report &= "Adjustment: No correction" & LineEnd(2)
-                Case 0
+                Case CORRECTION_TYPE_OFFSET
                     report &= "Adjustment: Offset" & LineEnd(2)
-                Case 1
+                Case CORRECTION_TYPE_OFFSET_AND_SPAN
                     report &= "Adjustment: Offset and span" & LineEnd(2)
             End Select
 
@@ -138,9 +138,9 @@ Partial Public Class frmMain
             report &= "New T1:  " & vbTab & FormatNumberNDigits(newT1, 7) & LineEnd(2)
 
             Select Case Me.correctionType
-                Case 2
+                Case CORRECTION_TYPE_NO_CORRECTION
                     report &= "Calibration correction:  None" & LineEnd(2)
-                Case 0, 1
+                Case CORRECTION_TYPE_OFFSET, CORRECTION_TYPE_OFFSET_AND_SPAN
                     report &= "Calibration correction:  Install new C1 and T1" & LineEnd(2)
             End Select
             Printer = New TextPrint(report)

@@ -4,7 +4,7 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Private deviceFound As Boolean = False
-    Private currentPage As Integer = 1
+    Private currentPage As Integer = PAGE_DATA
     ''' <summary>
     ''' Shared instance, the same object that Instance returns everywhere, so data added or edited
     ''' in other forms appears here.
@@ -66,7 +66,7 @@ Partial Public Class frmMain
 
         Refresh()
 
-        currentPage = 0
+        currentPage = PAGE_CALIBRATION_TYPE
 
         InitializeDataList()
         ' Header spacing matches the field widths 3, 16, 16 and 16 used in UpdateCalDataList.
@@ -158,20 +158,20 @@ Partial Public Class frmMain
 
         'Update offset and span error data.
         Select Case correctionType
-            Case 2  'Calibration uncorrected.
+            Case CORRECTION_TYPE_NO_CORRECTION  'Calibration uncorrected.
 
                 lblConformanceOffset.Text = "None"
                 lblConformanceOffsetLabel.Text = ""
                 lblConformanceSpan.Text = "None"
                 lblConformanceSpanLabel.Text = ""
 
-            Case 0  'Offset correction.
+            Case CORRECTION_TYPE_OFFSET  'Offset correction.
                 lblConformanceOffset.Text = FormatNumber(averageOffset, 4, TriState.True, TriState.False, TriState.False)
                 lblConformanceOffsetLabel.Text = "percent of full scale"
                 lblConformanceSpan.Text = "None"
                 lblConformanceSpanLabel.Text = ""
 
-            Case 1  'Offset and span adjustment.
+            Case CORRECTION_TYPE_OFFSET_AND_SPAN  'Offset and span adjustment.
                 lblConformanceOffset.Text = FormatNumber(offset, 4, TriState.True, TriState.False, TriState.False)
                 lblConformanceOffsetLabel.Text = "percent of full scale"
                 lblConformanceSpan.Text = FormatNumber(spanError, 4, TriState.True, TriState.False, TriState.False)
@@ -345,9 +345,9 @@ Partial Public Class frmMain
         pnlPlot.Visible = False
         ' The chart is opened from the data page (1) or the conformance page (3). The page it came
         ' from is shown again.
-        If (currentPage = 1) Then
+        If (currentPage = PAGE_DATA) Then
             pnlData.Visible = True
-        ElseIf (currentPage = 3) Then
+        ElseIf (currentPage = PAGE_CONFORMANCE) Then
             pnlConformance.Visible = True
         End If
         btnPrevious.Enabled = True
@@ -366,7 +366,7 @@ Partial Public Class frmMain
         calibrationType = CalibrationTypeEnum.C1T1
         lblStatus.Text = "Transducer:  Adjust C1/T1"
 
-        ChangePage(1, True, True)
+        ChangePage(PAGE_DATA, True, True)
 
         btnNext.Visible = True
         btnPrevious.Visible = True
@@ -382,7 +382,7 @@ Partial Public Class frmMain
         calibrationType = CalibrationTypeEnum.PAPM   'PA/PM calibration.
         lblStatus.Text = "Intelligent:  Adjust PA/PM"
 
-        ChangePage(1, True, True)
+        ChangePage(PAGE_DATA, True, True)
 
         btnNext.Visible = True
         btnPrevious.Visible = True
@@ -398,7 +398,7 @@ Partial Public Class frmMain
         calibrationType = CalibrationTypeEnum.C1T1   'C1/T1 calibration.
         lblStatus.Text = "Intelligent:  Adjust C1/T1"
 
-        ChangePage(1, True, True)
+        ChangePage(PAGE_DATA, True, True)
 
         btnNext.Visible = True
         btnPrevious.Visible = True
@@ -414,8 +414,8 @@ Partial Public Class frmMain
         ' choice, 3 for conformance, 4 for PA/PM and 5 for C1/T1. Page 2 is left through the
         ' adjustment buttons, not through Next.
         Select Case currentPage
-                'Data page (currentPage = 1)
-            Case 1
+                'Data page
+            Case PAGE_DATA
                 If txtPressureUnit.Text = "" Then
                     MsgBox("Bad pressure units value")
                     Exit Sub
@@ -431,7 +431,7 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
 
-                ChangePage(2, False, True)
+                ChangePage(PAGE_SUMMARY, False, True)
                 UpdateSummary()
 
                 ' Offset and span correction needs at least two points. With one point only no
@@ -442,13 +442,13 @@ Partial Public Class frmMain
                     btnOffsetSpanAdjustment.Enabled = True
                 End If
 
-            Case 2
+            Case PAGE_SUMMARY
                 'Already handled with corresponding click events.
 
-            Case 3
+            Case PAGE_CONFORMANCE
                 If calibrationType = CalibrationTypeEnum.C1T1 Then
 
-                    ChangePage(5, False, True)
+                    ChangePage(PAGE_CALCULATE_C1_T1, False, True)
                     ' The device read button is enabled only for intelligent devices. Transducer
                     ' boards have no serial read.
                     If (deviceType = DeviceTypeEnum.Intelligent) Then
@@ -475,17 +475,17 @@ Partial Public Class frmMain
                     ' Only codes 0, 1 and 2 set the label. Any other value leaves the previous
                     ' text in place.
                     Select Case correctionType
-                        Case 2
+                        Case CORRECTION_TYPE_NO_CORRECTION
                             lblCorrectionTypeC1T1.Text = "No correction"
-                        Case 0
+                        Case CORRECTION_TYPE_OFFSET
                             lblCorrectionTypeC1T1.Text = "Offset"
-                        Case 1
+                        Case CORRECTION_TYPE_OFFSET_AND_SPAN
                             lblCorrectionTypeC1T1.Text = "Offset and span"
                     End Select
 
                 ElseIf calibrationType = CalibrationTypeEnum.PAPM Then
 
-                    ChangePage(4, False, True)
+                    ChangePage(PAGE_CALCULATE_PA_PM, False, True)
 
                     If (deviceType = DeviceTypeEnum.Intelligent) Then
                         btnGetPAAndPMFromDevice.Enabled = True
@@ -502,11 +502,11 @@ Partial Public Class frmMain
                     txtNewPA.Clear()
                     txtNewPM.Clear()
                     Select Case correctionType
-                        Case 2
+                        Case CORRECTION_TYPE_NO_CORRECTION
                             lblCorrectionTypePAPM.Text = "No correction"
-                        Case 0
+                        Case CORRECTION_TYPE_OFFSET
                             lblCorrectionTypePAPM.Text = "Offset"
-                        Case 1
+                        Case CORRECTION_TYPE_OFFSET_AND_SPAN
                             lblCorrectionTypePAPM.Text = "Offset and span"
                     End Select
 
@@ -523,25 +523,25 @@ Partial Public Class frmMain
 
         Select Case currentPage
 
-            Case 1 'Entering data points
-                ChangePage(0, False, False)
+            Case PAGE_DATA 'Entering data points
+                ChangePage(PAGE_CALIBRATION_TYPE, False, False)
 
                 btnNext.Visible = False
                 btnPrevious.Visible = False
 
                 'Graph, summary, or conformance page.
-            Case 2
-                ChangePage(1, True, True)
+            Case PAGE_SUMMARY
+                ChangePage(PAGE_DATA, True, True)
 
                 'Calculate New C1/T1 or PA/PM page.
-            Case 3
+            Case PAGE_CONFORMANCE
                 ' Going back to page 2 rebuilds the summary from the current data.
-                ChangePage(2, False, True)
+                ChangePage(PAGE_SUMMARY, False, True)
                 UpdateSummary()
 
             ' The PA/PM and C1/T1 pages both go back to conformance.
-            Case 4, 5
-                ChangePage(3, True, True)
+            Case PAGE_CALCULATE_PA_PM, PAGE_CALCULATE_C1_T1
+                ChangePage(PAGE_CONFORMANCE, True, True)
 
         End Select
 
@@ -552,12 +552,12 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub btnNoAdjustment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnNoAdjustment.Click
 
-        ChangePage(3, True, True)
+        ChangePage(PAGE_CONFORMANCE, True, True)
         txtConformanceList.Clear()
 
         ' UpdateConformanceList switches on correctionType and reads the corrected values, so the
         ' type is set and the correction applied before the list is built.
-        correctionType = 2
+        correctionType = CORRECTION_TYPE_NO_CORRECTION
         ApplyCorrection()
         UpdateConformanceList()
 
@@ -568,10 +568,10 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub btnOffsetAdjustment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOffsetAdjustment.Click
 
-        ChangePage(3, True, True)
+        ChangePage(PAGE_CONFORMANCE, True, True)
         txtConformanceList.Clear()
 
-        correctionType = 0
+        correctionType = CORRECTION_TYPE_OFFSET
         ApplyCorrection()
         UpdateConformanceList()
 
@@ -582,10 +582,10 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub btnOffsetSpanAdjustment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOffsetSpanAdjustment.Click
 
-        ChangePage(3, True, True)
+        ChangePage(PAGE_CONFORMANCE, True, True)
         txtConformanceList.Clear()
 
-        correctionType = 1
+        correctionType = CORRECTION_TYPE_OFFSET_AND_SPAN
         ApplyCorrection()
         UpdateConformanceList()
 
@@ -593,9 +593,9 @@ Partial Public Class frmMain
 
     Private Sub btnCalculateNewC1AndT1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ChangePage(5, False, True)
+        ChangePage(PAGE_CALCULATE_C1_T1, False, True)
 
-        If (correctionType = 0) Then
+        If (correctionType = CORRECTION_TYPE_OFFSET) Then
             lblCorrectionTypePAPM.Text = "Offset"
         Else
             lblCorrectionTypePAPM.Text = "Offset and span"
@@ -625,9 +625,9 @@ Partial Public Class frmMain
 
     Private Sub btnCalculateNewPAAndPM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ChangePage(4, False, True)
+        ChangePage(PAGE_CALCULATE_PA_PM, False, True)
 
-        If (correctionType = 0) Then
+        If (correctionType = CORRECTION_TYPE_OFFSET) Then
             lblCorrectionTypePAPM.Text = "Offset"
         Else
             lblCorrectionTypePAPM.Text = "Offset and span"
