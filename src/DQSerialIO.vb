@@ -31,8 +31,8 @@ Public Class DQSerialIO
     ''' DateTime ticks are 100 ns, so one second is 10,000,000 ticks.
     ''' </summary>
     Const TICKS_PER_SECOND As Integer = 10000000
-    Const MILLISECS_PER_MINUTE As Integer = 1000
-    Private flag As Boolean
+    Const MILLISECS_PER_SECOND As Integer = 1000
+    Private portFound As Boolean
     Private abortSearch As Boolean = False
     Private serialSuccess As Boolean
     Private userChoseStopContinuousData As Boolean
@@ -87,7 +87,6 @@ Public Class DQSerialIO
             Return maxLoopDevices
         End Get
         Set(ByVal value As Integer)
-            Dim ex As New Exception
             serialSuccess = True        ' Initialize to success
             Try
                 ' Out-of-range values leave the setting unchanged, and the error goes to
@@ -100,7 +99,7 @@ Public Class DQSerialIO
                 Else
                     Throw New ArgumentOutOfRangeException("MaxDevicesInSerialLoop", "DQSerialIO parameter out of range: 2 - 98")
                 End If
-            Catch ex
+            Catch ex As Exception
                 serialSuccess = False        ' Set object global.
                 ErrMessage = ex.Message
             End Try
@@ -157,7 +156,6 @@ Public Class DQSerialIO
             Return baudRate
         End Get
         Set(ByVal value As Integer)
-            Dim ex As New Exception
             Try
                 serialSuccess = False        ' Set object global.
                 Dim i As Integer
@@ -176,7 +174,7 @@ Public Class DQSerialIO
                 If Not (serialSuccess) Then
                     Throw New ArgumentOutOfRangeException("Baud", "DQSerialIO invalid parameter value.")
                 End If
-            Catch ex
+            Catch ex As Exception
                 serialSuccess = False        ' Set object global.
                 ErrMessage = ex.Message
             End Try
@@ -192,7 +190,6 @@ Public Class DQSerialIO
             Return retries
         End Get
         Set(ByVal value As Integer)
-            Dim ex As New Exception
             serialSuccess = True        ' Initialize to success
             Try
                 If (value >= 0 And value <= 10) Then
@@ -200,7 +197,7 @@ Public Class DQSerialIO
                 Else
                     Throw New ArgumentOutOfRangeException("NumRetries", "DQSerialIO parameter out of range: 0 - 10")
                 End If
-            Catch ex
+            Catch ex As Exception
                 serialSuccess = False        ' Set object global.
                 ErrMessage = ex.Message
             End Try
@@ -218,29 +215,28 @@ Public Class DQSerialIO
             Return comPortNum
         End Get
         Set(ByVal value As Integer)
-            Dim ex As New Exception
-            Dim returnValue As Integer
+            Dim portIndex As Integer
             Try
                 portNameBuffer = If(IsUnix(), UnixCOMPorts(), SerialPort.GetPortNames())
                 serialSuccess = True        ' Initialize to success.
-                flag = False
+                portFound = False
 
-                For returnValue = 0 To UBound(portNameBuffer)
-                    buf = portNameBuffer(returnValue)
+                For portIndex = 0 To UBound(portNameBuffer)
+                    buf = portNameBuffer(portIndex)
                     ' Port names have the form "COM" + number, e.g. "COM3" gives 3. Only ports
                     ' present now are accepted. A name whose suffix is not a number makes CInt
                     ' throw, and the setter then fails.
                     If (CInt(buf.Substring(3, buf.Length - 3)) = value) Then
                         comPortNum = value
-                        flag = True 'So we know a match was found.
+                        portFound = True 'So we know a match was found.
                         Exit For
                     End If
-                Next returnValue
+                Next portIndex
 
-                If (flag = False) Then
+                If (portFound = False) Then
                     Throw New ArgumentOutOfRangeException("PortNum", "DQSerialIO: Invalid COM port number specified")
                 End If
-            Catch ex
+            Catch ex As Exception
                 serialSuccess = False        ' Set object global.
                 ErrMessage = ex.Message
             End Try
@@ -257,7 +253,6 @@ Public Class DQSerialIO
             Return deviceID
         End Get
         Set(ByVal value As String)
-            Dim ex As New Exception
             Try
                 serialSuccess = True
                 ' IDs need two characters ("05", not "5") because they are inserted into
@@ -269,7 +264,7 @@ Public Class DQSerialIO
                     '*** Unique device IDs that may be set are 01-99.
                     deviceID = value
                 End If
-            Catch ex
+            Catch ex As Exception
                 serialSuccess = False        ' Set object global.
                 ErrMessage = ex.Message
             End Try
@@ -287,7 +282,6 @@ Public Class DQSerialIO
             Return measTimeoutMs
         End Get
         Set(ByVal value As Integer)
-            Dim ex As New Exception
             Try
                 ' Accepted range is 1 to 999,999 ms.
                 If (value > 0) And (value < 1000000.0) Then
@@ -296,7 +290,7 @@ Public Class DQSerialIO
                 Else
                     Throw New ArgumentOutOfRangeException("MeasurementTimeoutMs", "DQSerialIO parameter out of range: 1 to 1,000,000")
                 End If
-            Catch ex
+            Catch ex As Exception
                 serialSuccess = False        ' Set object global.
                 ErrMessage = ex.Message
             End Try
@@ -315,7 +309,6 @@ Public Class DQSerialIO
             Return measType
         End Get
         Set(ByVal value As String)
-            Dim ex As New Exception
             serialSuccess = True
             Try
                 ' The value is checked case-insensitively but stored as passed. That case is
@@ -326,7 +319,7 @@ Public Class DQSerialIO
                 Else
                     Throw New ArgumentOutOfRangeException("MeasurementType", "DQSerialIO parameter invalid.  Valid values: P1, P3, Q1, Q3, RH, TT")
                 End If
-            Catch ex
+            Catch ex As Exception
                 serialSuccess = False        ' Set object global.
                 ErrMessage = ex.Message
             End Try
@@ -492,9 +485,9 @@ Public Class DQSerialIO
         Dim strBuffer As String   ' To buffer input data in case of multiple reads.
         Dim incorrectBaud As Integer = 0
         Dim i As Integer
-        Dim m_LastData As Long
+        Dim lastDataTicks As Long
         strBuffer = ""
-        m_LastData = DateTime.Now.Ticks
+        lastDataTicks = DateTime.Now.Ticks
         Try
             If comPort Is Nothing Then
                 Throw New Exception("Must open COM port prior to calling GetResponse()")
@@ -506,7 +499,7 @@ Public Class DQSerialIO
             serialSuccess = False
             Do
                 If comPort.BytesToRead <> 0 Then
-                    m_LastData = DateTime.Now.Ticks
+                    lastDataTicks = DateTime.Now.Ticks
                     Do While comPort.BytesToRead <> 0 'run until buffer is empty
                         strBuffer = strBuffer & Chr(comPort.ReadChar())
                     Loop
@@ -550,7 +543,7 @@ Public Class DQSerialIO
                 ' CLng before the multiply keeps the sum in Long, since 999,999 ms × 10,000 ≈
                 ' 1e10 ticks would overflow Integer. The timer restarts at each arrival, so it
                 ' limits silence, not total read time.
-                If (DateTime.Now.Ticks() > (m_LastData + CLng(measTimeoutMs) * 10000)) Then
+                If (DateTime.Now.Ticks() > (lastDataTicks + CLng(measTimeoutMs) * 10000)) Then
                     Throw New Exception("Serial timeout")
                 End If
                 Application.DoEvents()
@@ -727,9 +720,9 @@ Public Class DQSerialIO
         Dim strBuffer As String   ' To buffer input data in case of multiple reads.
         Dim incorrectBaud As Integer = 0
         Dim i As Integer
-        Dim m_LastData As Long
+        Dim lastDataTicks As Long
         strBuffer = ""
-        m_LastData = DateTime.Now.Ticks
+        lastDataTicks = DateTime.Now.Ticks
         Try
             If comPort Is Nothing Then
                 Throw New Exception("Must open COM port prior to calling GetQueryResponse()")
@@ -742,7 +735,7 @@ Public Class DQSerialIO
             Do
                 Application.DoEvents()
                 If comPort.BytesToRead <> 0 Then
-                    m_LastData = DateTime.Now.Ticks
+                    lastDataTicks = DateTime.Now.Ticks
                     Do While comPort.BytesToRead <> 0 'run until buffer is empty
                         strBuffer = strBuffer & Chr(comPort.ReadChar())
                     Loop
@@ -777,7 +770,7 @@ Public Class DQSerialIO
 
                 ' The timeout fits CInt for every allowed setting. The largest case, 300 baud
                 ' with 98 devices, is 10 / 300 × 5 × 98 + 3 ≈ 19.3 s, or 193,333,333 ticks.
-                If (DateTime.Now.Ticks() > (m_LastData + CInt(ParameterSetGetTimeout * TICKS_PER_SECOND))) Then
+                If (DateTime.Now.Ticks() > (lastDataTicks + CInt(ParameterSetGetTimeout * TICKS_PER_SECOND))) Then
                     Throw New Exception("Serial timeout")
                 End If
             Loop Until serialSuccess = True
@@ -857,7 +850,7 @@ Public Class DQSerialIO
     Private Function CalculateParameterSetGetTimeoutSec() As Double
         ' This uses 10 bits per character and 5 characters per device. For example, 9600 baud
         ' with 2 devices gives 10 / 9600 × 5 × 2 ≈ 0.0104 s, plus 3 s.
-        CalculateParameterSetGetTimeoutSec = CDbl(1 / (baudRate)) * (BITS_PER_CHAR) * 5 * maxLoopDevices + 3 ' Transfer time for the loop plus 3 seconds.
+        CalculateParameterSetGetTimeoutSec = 1 / baudRate * BITS_PER_CHAR * 5 * maxLoopDevices + 3 ' Transfer time for the loop plus 3 seconds.
     End Function
 
     ' ******************************************************************************
@@ -910,12 +903,12 @@ Public Class DQSerialIO
     ' ******************************************************************************
     Public Function GetIFReport(ByVal Columns As Integer) As String
         Dim strBuffer As String = ""  ' To buffer input data in case of multiple reads.
-        Dim m_LastData As Long
+        Dim lastDataTicks As Long
         Dim LastRead As Date = DateTime.Now
         Dim FirstFlag As Boolean = False
         Dim SleepCount As Integer
 
-        m_LastData = LastRead.Ticks()
+        lastDataTicks = LastRead.Ticks()
         ' OpenPort replaces comPort with the object returned by OpenSerialPort, so the
         ' encoding chosen at declaration is applied again here.
         comPort.Encoding = System.Text.Encoding.GetEncoding(28591)
@@ -960,7 +953,7 @@ Public Class DQSerialIO
                 Application.DoEvents()
                 If comPort.BytesToRead <> 0 Then
                     LastRead = DateTime.Now
-                    m_LastData = LastRead.Ticks()
+                    lastDataTicks = LastRead.Ticks()
                     FirstFlag = True
                     Do While comPort.BytesToRead <> 0 'run until buffer is empty
                         strBuffer = strBuffer & Chr(comPort.ReadChar())
@@ -968,7 +961,7 @@ Public Class DQSerialIO
                 Else
                     ' The report counts as finished after 0.3 s of silence plus SleepCount
                     ' once data has started, e.g. 0.8 s at 9600 baud.
-                    If ((FirstFlag = True) And ((DateTime.Now.Ticks - m_LastData) > (3000000 + (SleepCount)))) Then
+                    If ((FirstFlag = True) And ((DateTime.Now.Ticks - lastDataTicks) > (3000000 + (SleepCount)))) Then
                         serialSuccess = True
                         Exit Do
                     End If
@@ -976,7 +969,7 @@ Public Class DQSerialIO
 
                 ' Before any data arrives, this is the limit for the first byte, e.g. 1 s +
                 ' 0.5 s at 9600 baud with the default timeout.
-                If (DateTime.Now.Ticks() > (m_LastData + CLng(measTimeoutMs) * 10000 + SleepCount)) Then
+                If (DateTime.Now.Ticks() > (lastDataTicks + CLng(measTimeoutMs) * 10000 + SleepCount)) Then
                     Throw New Exception("Serial timeout")
                 End If
             Loop Until serialSuccess = True
@@ -1000,14 +993,14 @@ Public Class DQSerialIO
     ' ******************************************************************************
     Public Function CheckForContinuousSerialData(Optional ByRef serialData As String = "") As Boolean
         Dim byteXferTimeSec As Double         ' Time to listen at current baud
-        Dim m_LastData As Long
+        Dim lastDataTicks As Long
         Dim LastRead As Date = DateTime.Now
-        m_LastData = LastRead.Ticks()
+        lastDataTicks = LastRead.Ticks()
         Try
             ' With maxLoopDevices forced to 10 by StopContinuousSerialData, 9600 baud gives 10
             ' × 20 × 10 / 9600 ≈ 0.21 s plus 0.5 s, about 0.71 s of listening. At 300 baud it
             ' is about 7.2 s.
-            byteXferTimeSec = CDbl(1 / baudRate * 10 * 20 * maxLoopDevices + 1 / 2)
+            byteXferTimeSec = 1 / baudRate * 10 * 20 * maxLoopDevices + 1 / 2
             serialData = ""
             ' Discarding first means only bytes that arrive during the window count as
             ' unrequested output, not leftovers of earlier replies.
@@ -1018,7 +1011,7 @@ Public Class DQSerialIO
                 If comPort.BytesToRead > 0 Then serialData = serialData & comPort.ReadExisting()
                 Application.DoEvents()
                 LastRead = DateTime.Now
-            Loop While LastRead.Ticks() <= m_LastData + CLng(byteXferTimeSec * TICKS_PER_SECOND)
+            Loop While LastRead.Ticks() <= lastDataTicks + CLng(byteXferTimeSec * TICKS_PER_SECOND)
 
             ' Any byte counts, even noise. StopContinuousSerialData decides separately whether
             ' it looks like device frames. Success is set only on failure here, so a normal
@@ -1044,7 +1037,7 @@ Public Class DQSerialIO
         ' This is the same transfer time as above plus 0.5 s, e.g. ≈ 0.51 s at 9600 baud with
         ' 2 devices. The maximum is about 16.8 s (300 baud, 98 devices), which stays within
         ' CInt once the readers convert it to ticks.
-        CalculateFindDevicesTimeoutSec = CDbl(1 / (baudRate)) * (BITS_PER_CHAR) * 5 * maxLoopDevices + 1 / 2
+        CalculateFindDevicesTimeoutSec = 1 / baudRate * BITS_PER_CHAR * 5 * maxLoopDevices + 1 / 2
     End Function
 
     ' ******************************************************************************
@@ -1230,9 +1223,9 @@ Public Class DQSerialIO
 
         Dim strBuffer As String = ""   'To buffer input data in case of multiple reads.
         Dim incorrectBaud As Integer = 0
-        Dim m_LastData As Long
-        m_LastData = DateTime.Now.Ticks
-        Dim morsels() As String
+        Dim lastDataTicks As Long
+        lastDataTicks = DateTime.Now.Ticks
+        Dim pieces() As String
         Dim pos As Integer
 
         Try
@@ -1248,7 +1241,7 @@ Public Class DQSerialIO
             Do
                 'This loop will sit here waiting until the data is ready
                 If comPort.BytesToRead <> 0 Then
-                    m_LastData = DateTime.Now.Ticks
+                    lastDataTicks = DateTime.Now.Ticks
                     'run until buffer is empty
                     Do While comPort.BytesToRead <> 0
                         strBuffer = strBuffer & Chr(comPort.ReadChar())
@@ -1277,7 +1270,7 @@ Public Class DQSerialIO
                     Next pos
                 End If
 
-                If (DateTime.Now.Ticks() > (m_LastData + CInt(findDevicesTimeoutSec * TICKS_PER_SECOND))) Then
+                If (DateTime.Now.Ticks() > (lastDataTicks + CInt(findDevicesTimeoutSec * TICKS_PER_SECOND))) Then
                     'Comm port timed out so just kick out
                     Throw New Exception("Serial timeout")
                 End If
@@ -1292,13 +1285,13 @@ Public Class DQSerialIO
             Else
                 If strBuffer <> "" Then
                     ' The same filter as in Get99CommandResponse, fixed to VR.
-                    morsels = strBuffer.Split(New Char() {"*"c})
+                    pieces = strBuffer.Split(New Char() {"*"c})
                     strBuffer = ""
-                    For Each taste As String In morsels
+                    For Each piece As String In pieces
 
-                        If (taste.Length >= 7) AndAlso (taste.Substring(4, 2).ToUpper = "VR") Then
+                        If (piece.Length >= 7) AndAlso (piece.Substring(4, 2).ToUpper = "VR") Then
                             'VR
-                            strBuffer = strBuffer & "*" & taste
+                            strBuffer = strBuffer & "*" & piece
                         End If
                     Next
                 End If
@@ -1323,23 +1316,23 @@ Public Class DQSerialIO
     Public Function StopContinuousSerialData() As Boolean
 
         Dim pos As Integer
-        Dim tempoString As String = ""
+        Dim serialData As String = ""
         Dim moreresponse As Boolean
         Dim i As Integer = 0
         Dim ThisSlave As String
         Dim StopSlaves As String = ""
-        Dim Temp As Integer = maxLoopDevices
+        Dim savedMaxLoopDevices As Integer = maxLoopDevices
         ' The listening window in CheckForContinuousSerialData scales with maxLoopDevices, so
         ' it is sized here for 10 devices whatever loop size is configured. Every return below
         ' restores the saved value. A new exit path must do the same, or
         ' MaxDevicesInSerialLoop reports 10 afterwards.
-        maxLoopDevices = (BITS_PER_CHAR)
+        maxLoopDevices = 10
 
-        If (CheckForContinuousSerialData(tempoString)) Then
+        If (CheckForContinuousSerialData(serialData)) Then
 
             ' Data without a "*00" frame and a CRLF is not asked about, and the method still
             ' returns True.
-            If (tempoString.Contains("*00") And tempoString.Contains(vbCrLf)) Then
+            If (serialData.Contains("*00") And serialData.Contains(vbCrLf)) Then
                 Dim answer As MsgBoxResult
 
                 answer = MsgBox("Continuous serial data received.  Set MD=0?", MsgBoxStyle.YesNo)
@@ -1347,15 +1340,15 @@ Public Class DQSerialIO
                     userChoseStopContinuousData = True
                     i = 1
                     Do
-                        pos = tempoString.IndexOf("*")
+                        pos = serialData.IndexOf("*")
                         If (pos <> -1) Then
-                            tempoString = tempoString.Substring(pos, (tempoString.Length - (pos)))
-                            If (tempoString.Contains(vbCrLf) And (tempoString.Length >= 5)) Then
-                                Dim strSplit As String = tempoString.Substring(0, tempoString.IndexOf(vbCrLf))
+                            serialData = serialData.Substring(pos, (serialData.Length - (pos)))
+                            If (serialData.Contains(vbCrLf) And (serialData.Length >= 5)) Then
+                                Dim strSplit As String = serialData.Substring(0, serialData.IndexOf(vbCrLf))
 
                                 ' Dropping the leading "*" makes the next IndexOf find the
                                 ' following frame instead of this one again.
-                                tempoString = tempoString.Substring(1)
+                                serialData = serialData.Substring(1)
 
                                 ' Device output lines begin "*00" followed by the
                                 ' two-character ID at positions 3 and 4, e.g. "*0003..." gives
@@ -1394,7 +1387,7 @@ Public Class DQSerialIO
                         If moreresponse Then
                             If i < 3 Then
                                 comPort.DiscardInBuffer()
-                                If Not CheckForContinuousSerialData(tempoString) Then
+                                If Not CheckForContinuousSerialData(serialData) Then
                                     Exit Do
                                 End If
                                 StopSlaves = ""
@@ -1410,17 +1403,17 @@ Public Class DQSerialIO
                     ' Cleared on decline, so FindDevices asks again before changing MD on any
                     ' device.
                     userChoseStopContinuousData = False
-                    maxLoopDevices = Temp
+                    maxLoopDevices = savedMaxLoopDevices
                     Return False
                 End If
 
             End If
 
         Else
-            maxLoopDevices = Temp
+            maxLoopDevices = savedMaxLoopDevices
             Return True     ' Nothing found, so consider this all OK
         End If
-        maxLoopDevices = Temp
+        maxLoopDevices = savedMaxLoopDevices
         Return True
     End Function
 
@@ -1431,9 +1424,9 @@ Public Class DQSerialIO
 
         Dim strBuffer As String = ""   'To buffer input data in case of multiple reads.
         Dim incorrectBaud As Integer = 0
-        Dim m_LastData As Long
-        m_LastData = DateTime.Now.Ticks
-        Dim morsels() As String
+        Dim lastDataTicks As Long
+        lastDataTicks = DateTime.Now.Ticks
+        Dim pieces() As String
         Dim pos As Integer
 
         Try
@@ -1449,7 +1442,7 @@ Public Class DQSerialIO
             Do
                 'This loop will sit here waiting until the data is ready
                 If comPort.BytesToRead <> 0 Then
-                    m_LastData = DateTime.Now.Ticks
+                    lastDataTicks = DateTime.Now.Ticks
                     'run until buffer is empty
                     Do While comPort.BytesToRead <> 0
                         strBuffer = strBuffer & Chr(comPort.ReadChar())
@@ -1481,7 +1474,7 @@ Public Class DQSerialIO
                     Next pos
                 End If
 
-                If (DateTime.Now.Ticks() > (m_LastData + CInt(findDevicesTimeoutSec * TICKS_PER_SECOND))) Then
+                If (DateTime.Now.Ticks() > (lastDataTicks + CInt(findDevicesTimeoutSec * TICKS_PER_SECOND))) Then
                     'Comm port timed out so just kick out
                     Throw New Exception("Serial timeout")
                 End If
@@ -1501,12 +1494,12 @@ Public Class DQSerialIO
                     ' Splitting on "*" leaves an empty first piece and one piece per line.
                     ' Only pieces with the command at positions 4 and 5, such as "0001VR..."
                     ' or "9900VR", are kept, and each gets its "*" back.
-                    morsels = strBuffer.Split(New Char() {"*"c})
+                    pieces = strBuffer.Split(New Char() {"*"c})
                     strBuffer = ""
-                    For Each taste As String In morsels
+                    For Each piece As String In pieces
 
-                        If (taste.Length >= 7) AndAlso (taste.Substring(4, 2).ToUpper = Command.ToUpper()) Then
-                            strBuffer = strBuffer & "*" & taste
+                        If (piece.Length >= 7) AndAlso (piece.Substring(4, 2).ToUpper = Command.ToUpper()) Then
+                            strBuffer = strBuffer & "*" & piece
                         End If
                     Next
                 End If

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports SydeLix.DRATAZOUtil
 
 ''' <summary>
 ''' Singleton store of one calibration run: a full-scale pressure and an ordered list of

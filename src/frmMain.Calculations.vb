@@ -1,11 +1,4 @@
-Imports Iocomp.Instrumentation
-Imports System.Windows.Forms
-Imports System.IO
-
 Partial Public Class frmMain
-    Inherits System.Windows.Forms.Form
-
-    ' New calibration parameters
 
     Sub LinearFit(ByVal appliedPressure() As Double, ByVal indicatedPressure() As Double, ByVal n As Integer)
         ' Least-squares fit of indicated = XA + XB * applied. For example, points (0, 0.1), (10,
@@ -20,10 +13,10 @@ Partial Public Class frmMain
         xy = 0
         xx = 0
         For i = 0 To n - 1
-            x1 = x1 + appliedPressure(i)    ' PP3
-            y1 = y1 + indicatedPressure(i)  ' PP4
-            xy = xy + appliedPressure(i) * indicatedPressure(i)   ' PP5
-            xx = xx + appliedPressure(i) * appliedPressure(i)   ' PP6
+            x1 = x1 + appliedPressure(i)
+            y1 = y1 + indicatedPressure(i)
+            xy = xy + appliedPressure(i) * indicatedPressure(i)
+            xx = xx + appliedPressure(i) * appliedPressure(i)
         Next i
         ' A zero denominator means all applied pressures are equal, or there are no points. XA and
         ' XB then stay 0 from the reset above, and callers read XB = 0 as a failed fit.

@@ -1,5 +1,4 @@
 Partial Class frmMain
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents pnlData As System.Windows.Forms.Panel
     Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
@@ -88,5 +87,5 @@ Partial Class frmMain
     Friend WithEvents Label45 As System.Windows.Forms.Label
     Friend WithEvents lblOldT1 As System.Windows.Forms.Label
     Friend WithEvents txtOldT1 As System.Windows.Forms.TextBox
-    Friend WithEvents txt As System.Windows.Forms.Label
+    Friend WithEvents lblOldC1 As System.Windows.Forms.Label
 End Class

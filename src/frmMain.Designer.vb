@@ -119,7 +119,7 @@ Partial Class frmMain
         Me.Label45 = New System.Windows.Forms.Label
         Me.lblOldT1 = New System.Windows.Forms.Label
         Me.txtOldT1 = New System.Windows.Forms.TextBox
-        Me.txt = New System.Windows.Forms.Label
+        Me.lblOldC1 = New System.Windows.Forms.Label
         Me.txtOldC1 = New System.Windows.Forms.TextBox
         Me.Label7 = New System.Windows.Forms.Label
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
@@ -1023,7 +1023,7 @@ Partial Class frmMain
         Me.pnlCalculateNewC1T1.Controls.Add(Me.Label45)
         Me.pnlCalculateNewC1T1.Controls.Add(Me.lblOldT1)
         Me.pnlCalculateNewC1T1.Controls.Add(Me.txtOldT1)
-        Me.pnlCalculateNewC1T1.Controls.Add(Me.txt)
+        Me.pnlCalculateNewC1T1.Controls.Add(Me.lblOldC1)
         Me.pnlCalculateNewC1T1.Controls.Add(Me.txtOldC1)
         Me.pnlCalculateNewC1T1.Location = New System.Drawing.Point(12, 12)
         Me.pnlCalculateNewC1T1.Name = "pnlCalculateNewC1T1"
@@ -1228,14 +1228,14 @@ Partial Class frmMain
         Me.txtOldT1.Size = New System.Drawing.Size(75, 20)
         Me.txtOldT1.TabIndex = 1
         '
-        'txt
+        'lblOldC1
         '
-        Me.txt.AutoSize = True
-        Me.txt.Location = New System.Drawing.Point(47, 97)
-        Me.txt.Name = "txt"
-        Me.txt.Size = New System.Drawing.Size(39, 13)
-        Me.txt.TabIndex = 9
-        Me.txt.Text = "Old C1"
+        Me.lblOldC1.AutoSize = True
+        Me.lblOldC1.Location = New System.Drawing.Point(47, 97)
+        Me.lblOldC1.Name = "lblOldC1"
+        Me.lblOldC1.Size = New System.Drawing.Size(39, 13)
+        Me.lblOldC1.TabIndex = 9
+        Me.lblOldC1.Text = "Old C1"
         '
         'txtOldC1
         '

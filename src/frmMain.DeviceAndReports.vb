@@ -1,10 +1,4 @@
 Partial Public Class frmMain
-    Inherits System.Windows.Forms.Form
-
-    ' Find devices variables
-    ' Variables for shared data
-    ' Recalibration data
-    ' The comport
 
     Private Sub PrintReport(ByVal sn As String, ByVal units As String, ByVal oldC1 As String, ByVal oldT1 As String, ByVal D1 As String, ByVal newC1 As Double, ByVal newT1 As Double)
         Dim APP As Double
@@ -632,7 +626,7 @@ Partial Public Class frmMain
         ' If a device was found, change the device id and the port id to that of the found device.
         Dim found As Integer = diaFindDevices.NumDevicesFound
         If found > 0 Then
-            If (diaFindDevices.DeviceBaudRate <> 0) And (diaFindDevices.DeviceBaudRate <> 0) Then
+            If diaFindDevices.DeviceBaudRate <> 0 Then
                 comport.Baud = diaFindDevices.DeviceBaudRate
             End If
             If diaFindDevices.DeviceID <> Nothing Then

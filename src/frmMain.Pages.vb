@@ -1,7 +1,6 @@
 Option Explicit On
 
 Partial Public Class frmMain
-    Inherits System.Windows.Forms.Form
 
     Private deviceFound As Boolean = False
     Private currentPage As Integer = PAGE_DATA
@@ -22,8 +21,8 @@ Partial Public Class frmMain
         ' Culture is fixed to en-US before any control exists, so Double.TryParse and the number
         ' formats below always use a period as decimal separator, whatever the workstation's
         ' regional settings.
-        Threading.Thread.CurrentThread.CurrentCulture = CType(New Globalization.CultureInfo("en-US"), Globalization.CultureInfo)
-        Threading.Thread.CurrentThread.CurrentUICulture = CType(New Globalization.CultureInfo("en-US"), Globalization.CultureInfo)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-US")
 
         'This call is required by the Windows Form Designer. 
         InitializeComponent()

@@ -1,10 +1,6 @@
 Option Explicit On
 Option Strict On
 
-Imports System.IO.Ports
-Imports System.Runtime.InteropServices
-Imports Iocomp.Instrumentation.WF40.Plot
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
@@ -83,13 +79,6 @@ Partial Public Class frmMain
     Private pRaw() As Double            'Array to store the results of paste to the data table.  This array is the definitive list of raw data.  No data selection takes place in the raw data list, and no corrections are performed on it.  It is 
     'purely raw data captured from the DUT.
     Private pErr() As Double            'The error array, derived from subtracting the adjusted value from the source (displayed value usually)
-
-    'Other
-    'recalibration occurs.
-
-    'IM Plot for calibration step
-
-    'Communication class
 
     'Enums
     Private Const DEVICE_TYPE_TRANSDUCER As Integer = 0
