@@ -70,24 +70,24 @@ Partial Public Class frmMain
     Private D1 As Double
 
     'Arrays
-    Private pConf() As Double           'Array to hold each element's RMS conformance so the mean RMS can be calculated
     ''' <summary>
     ''' An array declared this way is Nothing until it is assigned or ReDim'd. Reading Length or an
     ''' element before then throws NullReferenceException.
     ''' </summary>
+    Private pConf() As Double           'Array to hold each element's RMS conformance so the mean RMS can be calculated
     Private pCorr() As Double           'Array to hold the final corrections array, when there is no manual adjustments
     Private pRaw() As Double            'Array to store the results of paste to the data table.  This array is the definitive list of raw data.  No data selection takes place in the raw data list, and no corrections are performed on it.  It is 
     'purely raw data captured from the DUT.
     Private pErr() As Double            'The error array, derived from subtracting the adjusted value from the source (displayed value usually)
 
     'Enums
-    Private Const DEVICE_TYPE_TRANSDUCER As Integer = 0
     ''' <summary>
     ''' These are plain Integer constants, not an Enum, so the compiler does not keep the groups
     ''' apart. DEVICE_TYPE_TRANSDUCER, CALIBRATION_TYPE_C1T1, PAGE_CALIBRATION_TYPE and
     ''' CORRECTION_TYPE_OFFSET are all 0. Testing a field against a constant from the wrong group
     ''' still compiles and can match.
     ''' </summary>
+    Private Const DEVICE_TYPE_TRANSDUCER As Integer = 0
     Private Const DEVICE_TYPE_INTELLIGENT As Integer = 1
     Private Const CALIBRATION_TYPE_C1T1 As Integer = 0
     Private Const CALIBRATION_TYPE_PAPM As Integer = 1
