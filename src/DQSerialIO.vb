@@ -217,7 +217,7 @@ Public Class DQSerialIO
         Set(ByVal value As Integer)
             Dim portIndex As Integer
             Try
-                portNameBuffer = If(IsUnix(), UnixCOMPorts(), SerialPort.GetPortNames())
+                portNameBuffer = SystemCOMPorts()
                 serialSuccess = True        ' Initialize to success.
                 portFound = False
 
@@ -867,7 +867,7 @@ Public Class DQSerialIO
         Dim availableCOMs As New ArrayList()
         Dim item As String
         Try
-            For Each item In If(IsUnix(), UnixCOMPorts(), My.Computer.Ports.SerialPortNames)
+            For Each item In SystemCOMPorts()
                 availableCOMs.Add(item)
             Next
 
@@ -886,15 +886,14 @@ Public Class DQSerialIO
     End Function
 
     ' ******************************************************************************
-    ' Mono on Unix opens a port name as a path, so there the ports are the COM<n> entries
-    ' of the working directory.
+    ' The names of the system's serial ports. Mono on Unix opens a port name as a path, so
+    ' there the ports are the COM<n> entries of the working directory.
     ' ******************************************************************************
-    Private Shared Function IsUnix() As Boolean
-        Return Environment.OSVersion.Platform = PlatformID.Unix
-    End Function
-
-    Private Shared Function UnixCOMPorts() As String()
-        Return (From entry In IO.Directory.GetFileSystemEntries(".", "COM*") Select IO.Path.GetFileName(entry)).ToArray()
+    Private Shared Function SystemCOMPorts() As String()
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Return (From entry In IO.Directory.GetFileSystemEntries(".", "COM*") Select IO.Path.GetFileName(entry)).ToArray()
+        End If
+        Return SerialPort.GetPortNames()
     End Function
 
     ' ******************************************************************************
